@@ -1,0 +1,63 @@
+Imports System.Net.Sockets
+
+Public Class Client
+
+    Private Const BUFSIZE As Integer = 32768
+    Private Const TBLOCK As Integer = 1024
+
+    Private byteData(BUFSIZE) As Byte
+    Private mySocket As Socket
+
+    Friend Event Disconnected()
+    Friend Event DataReceived(ByVal Data As String)
+
+    Friend Sub New(ByVal s As Socket)
+
+        mySocket = s
+        Send("OK")
+        mySocket.BeginReceive(byteData, 0, TBLOCK, SocketFlags.None, AddressOf DoReceive, Nothing)
+
+    End Sub
+
+    Private Sub DoReceive(ByVal ar As IAsyncResult)
+
+        Try
+
+            Dim iRx As Integer = mySocket.EndReceive(ar)
+
+            ' Zero bytes read means the peer has closed the connection.
+            If iRx < 1 Then
+                RaiseEvent Disconnected()
+                Return
+            End If
+
+            ' Queued bytes are drained only while another 1024-byte block fits, so reading stops
+            ' once 31744 bytes are held. One message can span several DataReceived events.
+            While mySocket.Available > 0 And iRx < (BUFSIZE - TBLOCK)
+                Dim block As Integer = mySocket.Receive(byteData, iRx, TBLOCK, SocketFlags.None)
+                iRx += block
+            End While
+
+            Dim msg As String = System.Text.Encoding.UTF8.GetString(byteData, 0, iRx)
+            RaiseEvent DataReceived(msg)
+            mySocket.BeginReceive(byteData, 0, TBLOCK, SocketFlags.None, AddressOf DoReceive, Nothing)
+
+        Catch ex As Exception
+            RaiseEvent Disconnected()
+
+        End Try
+
+    End Sub
+
+    Public Sub Send(ByVal Data As String)
+
+        ' An empty reply is replaced by one character so the peer always receives some bytes.
+        If Data = "" Then
+            Data = "￼"
+        End If
+        Dim byteData = System.Text.Encoding.UTF8.GetBytes(Data)
+        mySocket.Send(byteData)
+
+    End Sub
+
+End Class

@@ -1,0 +1,54 @@
+Imports System.ComponentModel
+
+Public Class TCPLink
+
+    Private Sub TCPLink_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If Not Licensed() Then
+            MsgBox("CyteNex 8 Gold Edition must be running to use this application!", MsgBoxStyle.Critical, "CyteNex 8 TCP Link for InDesign")
+            Close()
+        Else
+            InstallInDesignScript(False)
+            Dim definitivePort As Integer = FindDefaultTCPPort()
+            Dim startPort As Integer = FindAvailableServerPort(definitivePort)
+            SaveDefaultTCPPort(startPort)
+            ' Only a positive port starts the listener; otherwise the form closes.
+            If startPort > 0 Then
+                StartTCPListener(startPort)
+                ' The form is only hidden, so the tray icon stays as the way to reach Setup and
+                ' Exit.
+                Me.Hide()
+            Else
+                Close()
+            End If
+        End If
+    End Sub
+
+    Private Sub TCPLink_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' Every close path stops the listener, including the unlicensed one.
+        CloseTCPListener()
+    End Sub
+
+    Private Sub TCPIcon_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCPIcon.DoubleClick
+        ConfirmClose()
+    End Sub
+
+    ''' <summary>
+    ''' The tray double-click and the Exit menu item both go through this prompt.
+    ''' </summary>
+    Private Sub ConfirmClose()
+        Dim msg As String = "If you exit, you will no longer be able" & vbNewLine & _
+                            "to use the Lao Add-In for InDesign." & vbNewLine & vbNewLine & _
+                            "Close link anyway?"
+        Dim ttl As String = "CyteNex 8 TCP Link"
+        If MsgBox(msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, ttl) = MsgBoxResult.Yes Then Close()
+    End Sub
+
+    Private Sub ExitItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitItem.Click
+        ConfirmClose()
+    End Sub
+
+    Private Sub ConfigItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfigItem.Click
+        My.Forms.TCPConfig.ShowDialog()
+    End Sub
+
+End Class
