@@ -5,7 +5,7 @@ Public Class TCPLink
     Private Sub TCPLink_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not Licensed() Then
             MsgBox("CyteNex 8 Gold Edition must be running to use this application!", MsgBoxStyle.Critical, "CyteNex 8 TCP Link for InDesign")
-            Close()
+            BeginInvoke(New MethodInvoker(AddressOf Close))
         Else
             InstallInDesignScript(False)
             Dim definitivePort As Integer = FindDefaultTCPPort()
@@ -18,7 +18,7 @@ Public Class TCPLink
                 ' Exit.
                 Me.Hide()
             Else
-                Close()
+                BeginInvoke(New MethodInvoker(AddressOf Close))
             End If
         End If
     End Sub

@@ -1,0 +1,43 @@
+#!/usr/bin/env bash
+# Installs what is missing, builds every part and runs all tests under Mono.
+# Last line: "N passed, N failed".
+set -euo pipefail
+cd "$(dirname "$0")"
+root=$(pwd)
+
+need=()
+for c in mono:mono-complete xvfb-run:xvfb xauth:xauth gcc:gcc sqlite3:sqlite3; do
+  command -v "${c%%:*}" >/dev/null || need+=("${c#*:}")
+done
+[ -f /usr/lib/mono/4.5/Mono.Data.Sqlite.dll ] || need+=(mono-complete)
+if [ ${#need[@]} -gt 0 ]; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
+fi
+
+parts=(002_TCPLink/src/TCPLink.vbproj)
+tests=(002_TCPLink/tests/TCPLink.Tests.vbproj)
+for p in "${parts[@]}" "${tests[@]}"; do
+  dotnet build -nologo -v q "$p" | grep -E "error|Warn|Error" || true
+  [ "${PIPESTATUS[0]}" -eq 0 ] || { echo "build failed: $p"; exit 1; }
+done
+
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+export MONO_IOMAP=all
+testhome=$(mktemp -d)
+passed=0; failed=0
+for t in "${tests[@]}"; do
+  dll="$(dirname "$t")/bin/Debug/net48/$(basename "$t" .vbproj).dll"
+  out=$(HOME="$testhome" xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1) || true
+  echo "$out"
+  line=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)
+  [ -n "$line" ] || { failed=$((failed+1)); continue; }
+  total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/')
+  errs=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
+  fails=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/')
+  skips=$(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
+  passed=$((passed + total - fails - skips))
+  failed=$((failed + fails + errs))
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ]
