@@ -15,12 +15,20 @@ if [ ${#need[@]} -gt 0 ]; then
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
 fi
 
-parts=(002_TCPLink/src/TCPLink.vbproj)
-tests=(002_TCPLink/tests/TCPLink.Tests.vbproj)
+parts=(001_BrireLor/src/BrireLor.vbproj 002_TCPLink/src/TCPLink.vbproj)
+tests=(001_BrireLor/tests/BrireLor.Tests.vbproj 002_TCPLink/tests/TCPLink.Tests.vbproj)
 for p in "${parts[@]}" "${tests[@]}"; do
   dotnet build -nologo -v q "$p" | grep -E "error|Warn|Error" || true
   [ "${PIPESTATUS[0]}" -eq 0 ] || { echo "build failed: $p"; exit 1; }
 done
+
+# Native stand-ins, beside each exe and test assembly.
+for out in 001_BrireLor/src 001_BrireLor/tests; do
+  for lib in LaoKey8 kernel32 user32; do
+    gcc -shared -fPIC -O2 -o "$out/bin/Debug/net48/lib$lib.so" "stubs/native/$lib.c"
+  done
+done
+bash 001_BrireLor/data/install.sh
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 export MONO_IOMAP=all

@@ -9,5 +9,6 @@ case "$part" in
   *) echo "usage: run.sh BrireLor|TCPLink"; exit 2 ;;
 esac
 [ -f "$exe" ] || { echo "$exe is missing: run build.sh first"; exit 1; }
+[ "$part" = BrireLor ] && bash 001_BrireLor/data/install.sh
 export MONO_IOMAP=all PATH="$(pwd)/stubs/bin:$PATH"
 if [ -n "${DISPLAY:-}" ]; then exec mono "$exe" "${@:2}"; else exec xvfb-run -a mono "$exe" "${@:2}"; fi

@@ -10,6 +10,13 @@ Module Activation
 
     Friend Declare Function InternetGetConnectedState Lib "wininet.dll" (ByRef lpSFlags As Integer, ByVal dwReserved As Integer) As Boolean
 
+    ''' <summary>
+    ''' Hands the activation code to the licence validator.
+    ''' </summary>
+    Friend Sub UpdateLicense(ByVal sCode As String)
+        License.FromKey(sCode)
+    End Sub
+
     Public Sub ResetLicense(ByVal AllUsers As Boolean)
         'reset user license
         SaveSetting("License", "ActivationCode", "", 2)

@@ -687,7 +687,7 @@ Public Class BrireLor
         If ((Options.WordList And 1) = 0) Then
             CheckLaoString = BreakAtSyllables(s)
         Else
-            CheckLaoString = SplitLaoByWords(s, False, False)
+            CheckLaoString = LaoDictionary.SplitLaoByWords(s, False, False)
         End If
 
     End Function
@@ -698,7 +698,7 @@ Public Class BrireLor
         If ((Options.WordList And 1) = 0) Then
             WrapLaoString = BreakAtSyllables(s)
         Else
-            WrapLaoString = SplitLaoByWords(s, True, False)
+            WrapLaoString = LaoDictionary.SplitLaoByWords(s, True, False)
         End If
     End Function
 

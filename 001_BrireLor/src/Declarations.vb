@@ -151,6 +151,20 @@ Module Declarations
     Public Const MAX_TRIAL_PERIOD As Integer = 30
     Public AllFonts() As FontEntry
     ''' <summary>
+    ''' The variant type of a Char, as VarType gives it.
+    ''' </summary>
+    Public Const vbChar As VariantType = VariantType.Char
+    ''' <summary>
+    ''' The keyboard state a Lao word box sets (mapped, Unicode, no wrap), under the mask of those
+    ''' three bits.
+    ''' </summary>
+    Public Enum LaoKeyboard
+        LaoRoman = MD_MAPPED Or MD_UNICODE
+    End Enum
+    Public Enum KeyRepeatState
+        CharacterDefault = MD_MAPPED Or MD_UNICODE Or MD_WRAP
+    End Enum
+    ''' <summary>
     ''' A value of -1 passed as hWndInsertAfter to SetWindowPos places the window above all
     ''' non-topmost windows.
     ''' </summary>

@@ -1,4 +1,5 @@
 Imports Microsoft.Win32
+Imports System.Runtime.InteropServices
 Module Initialization
 
 ' Initialization and termination
@@ -6,7 +7,7 @@ Module Initialization
 ' ExitBrireLor may be called to terminate normally
 '   (event procs must still have ChDir "" to release current directory)
 ' 32-bit native
-Private Declare Function Initialize Lib "LaoKey8" (ByVal Logging As Boolean, ByRef DebugFile As String) As Boolean
+Private Declare Function Initialize Lib "LaoKey8" (ByVal Logging As Boolean, <MarshalAs(UnmanagedType.LPStr)> ByRef DebugFile As String) As Boolean
 
 Private Declare Function CheckIntegrity Lib "LaoKey8" () As Boolean
 
@@ -17,15 +18,15 @@ POWERPOINT
 ACCESS
 End Enum
 
-Private Declare Function InstallAddIn Lib "LaoKey8" (ByRef AddIn As String, ByRef AddInPath As String, ByRef Menu As String) As Boolean
+Private Declare Function InstallAddIn Lib "LaoKey8" (<MarshalAs(UnmanagedType.LPStr)> ByRef AddIn As String, <MarshalAs(UnmanagedType.LPStr)> ByRef AddInPath As String, <MarshalAs(UnmanagedType.LPStr)> ByRef Menu As String) As Boolean
 
-Public Declare Function LicenseFromKey Lib "LaoKey8" (ByRef pKey As String, ByRef Licence As Integer, ByRef Options As Integer, ByRef Seat As Integer) As Integer
+Public Declare Function LicenseFromKey Lib "LaoKey8" (<MarshalAs(UnmanagedType.LPStr)> ByRef pKey As String, ByRef Licence As Integer, ByRef Options As Integer, ByRef Seat As Integer) As Integer
 
 Private Declare Function EnableMapping Lib "LaoKey8" (ByVal Enable As Integer) As Boolean
 
-Public Declare Function EnableDebugging Lib "LaoKey8" (ByVal Enable As Boolean, ByRef DebugFile As String) As Boolean
+Public Declare Function EnableDebugging Lib "LaoKey8" (ByVal Enable As Boolean, <MarshalAs(UnmanagedType.LPStr)> ByRef DebugFile As String) As Boolean
 
-Public Declare Sub Debug Lib "LaoKey8" (ByRef pText As String)
+Public Declare Sub Debug Lib "LaoKey8" (<MarshalAs(UnmanagedType.LPStr)> ByRef pText As String)
 
 Public Declare Function SetHotkey Lib "LaoKey8" (ByVal HotKey As Integer) As Boolean
 

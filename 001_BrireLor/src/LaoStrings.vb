@@ -431,6 +431,10 @@ Module LaoStrings
         Return RomanString
 
     End Function
+    'EXPORT: The character n places into the Thai-Lao block (U+0E00), e.g. 160 gives U+0EA0
+    Function thorLaoStr(n As Integer) As String
+        Return ChrW(&HE00 + n)
+    End Function
     'EXPORT: Clean any other character out of a Laotext string
     Function TrimLao(sLao As String) As String
         Dim KillSeparators As New Regex("[\u200B\xAD\x1F\xB7\x20\x2D]")

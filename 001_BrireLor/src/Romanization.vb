@@ -234,7 +234,7 @@ Module Romanization
                 reply &= blank & RomanizeSyllable(pa(e))
             Next
         Else
-            s = SplitLaoByWords(s, True, False)
+            s = LaoDictionary.SplitLaoByWords(s, True, False)
             pa = Split(s, delimiter, -1, CompareMethod.Binary)
 
             For e = 0 To pa.Count - 1

@@ -1,4 +1,25 @@
 ''' <summary>
+''' How listed words are broken at the end of a line (Settings.Hyphenation).
+''' </summary>
+Public Enum Hyphenation
+    NONE = 0
+    HIDDEN = 1
+    VISIBLE = 2
+End Enum
+
+''' <summary>
+''' How a Thai word with several Lao equivalents is converted (Settings.ThaiLaoSelection).
+''' </summary>
+Public Module Lao_Activator
+    Public Enum ThaiLaoSelections
+        Best = 1
+        Default_OK = 2
+        InsertAll = 3
+        None = 4
+    End Enum
+End Module
+
+''' <summary>
 ''' One user's option set. Load and Save use the same section and key names, so a field's name must
 ''' stay matched in both.
 ''' </summary>

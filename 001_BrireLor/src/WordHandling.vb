@@ -81,6 +81,14 @@ Public Class LaoDictionary
     Public Shared Dict As New SortedDictionary(Of LaoString, LaoWordEntry)
 
     ''' <summary>
+    ''' Settings.SortMethod: IVFT selects sortkey2 in Read.
+    ''' </summary>
+    Public Enum SortMethods
+        IFVT = 1
+        IVFT = 2
+    End Enum
+
+    ''' <summary>
     ''' Row count from a separate COUNT query; it is not updated when words are added or removed
     ''' later.
     ''' </summary>

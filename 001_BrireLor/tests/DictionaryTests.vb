@@ -1,0 +1,43 @@
+<Collection("BrireLor")>
+Public Class DictionaryTests
+
+    Private Const ZWSP As Char = ChrW(&H200B)
+
+    <Fact>
+    Public Sub SplitsAPhraseAtTheWordBoundary()
+        Assert.True(LaoDictionary.Dict.Count >= 12)
+        Assert.Equal("ໂຮງ" & ZWSP & "ຮຽນ" & ZWSP & "ລາວ", LaoDictionary.SplitLaoByWords("ໂຮງຮຽນລາວ", True))
+    End Sub
+
+    <Fact>
+    Public Sub AddsAndDeletesAUserWord()
+        Using connect = Initialization.ConnectCyteNexDatabase(False)
+            connect.Open()
+            Assert.True(LaoDictionary.AddWordToUserList("ກາງຄືນ", connect, False))
+            Assert.True(LaoDictionary.UserWord("ກາງຄືນ"))
+            Assert.False(LaoDictionary.AddWordToUserList("ກາງຄືນ", connect, False))
+            Assert.True(LaoDictionary.DeleteWordFromUserList("ກາງຄືນ", connect))
+            Assert.False(LaoDictionary.UserWord("ກາງຄືນ"))
+            ' A built-in word is not removed.
+            Assert.False(LaoDictionary.DeleteWordFromUserList("ລາວ", connect))
+            connect.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConvertsThaiByWordListAndPatterns()
+        ThaiDictionary.ReloadThaiLao()
+        Assert.Equal("ສະບາຍດີ", ThaiStrings.ThaiToLao("สวัสดี"))
+        ' Not in the list: the syllable templates give ກິນ for กิน.
+        Assert.Equal("ກິນ", ThaiStrings.ThaiToLao("กิน"))
+        ' Two Lao choices: the default one comes first.
+        Assert.Equal("ຮັກ", ThaiStrings.ThaiToLao("รัก"))
+    End Sub
+
+    <Fact>
+    Public Sub RomanizesAPhrase()
+        Romanization.ReadRomanTable(0)
+        Assert.Equal("sa baay dii", Romanization.RomanizePhrase("ສະບາຍດີ"))
+    End Sub
+
+End Class

@@ -1,0 +1,154 @@
+/* Stand-in for the kernel32.dll calls BrireLor makes. Named pipes are served over the Unix
+ * socket that .NET's NamedPipeClientStream uses on Mono ($TMPDIR/CoreFxPipe_<name>, /tmp/
+ * when TMPDIR is unset), so TCPLink and any .NET client reach BrireLor's pipe server. Events
+ * are never signalled here, so a wait runs out its timeout. */
+#define _GNU_SOURCE
+#include <errno.h>
+#include <poll.h>
+#include <stdio.h>
+#include <stdlib.h>
+#include <string.h>
+#include <sys/socket.h>
+#include <sys/syscall.h>
+#include <sys/un.h>
+#include <time.h>
+#include <unistd.h>
+
+#define MAXPIPES 16
+#define EVENTBASE 0x1000
+#define WAIT_TIMEOUT 258
+
+static struct { int used, listener, client; char path[108]; } pipes[MAXPIPES];
+static int events;
+
+static void socket_path(const char *name, char *path, size_t size)
+{
+    const char *p = strrchr(name, '\\'), *tmp = getenv("TMPDIR");
+    size_t n;
+    name = p ? p + 1 : name;
+    if (!tmp || !*tmp) tmp = "/tmp/";
+    n = strlen(tmp);
+    snprintf(path, size, "%s%sCoreFxPipe_%s", tmp, tmp[n - 1] == '/' ? "" : "/", name);
+}
+
+static int socket_address(const char *name, struct sockaddr_un *a)
+{
+    memset(a, 0, sizeof *a);
+    a->sun_family = AF_UNIX;
+    socket_path(name, a->sun_path, sizeof a->sun_path);
+    return socket(AF_UNIX, SOCK_STREAM, 0);
+}
+
+int CreateNamedPipeA(const char *name, int openMode, int pipeMode, int maxInstances,
+                     int outSize, int inSize, int timeout, void *security)
+{
+    struct sockaddr_un a;
+    int h, fd;
+    for (h = 0; h < MAXPIPES && pipes[h].used; h++) ;
+    if (h == MAXPIPES || (fd = socket_address(name, &a)) < 0) return -1;
+    unlink(a.sun_path);
+    if (bind(fd, (struct sockaddr *)&a, sizeof a) < 0 || listen(fd, maxInstances) < 0) { close(fd); return -1; }
+    pipes[h].used = 1;
+    pipes[h].listener = fd;
+    pipes[h].client = -1;
+    strcpy(pipes[h].path, a.sun_path);
+    return h + 1;
+}
+
+static int valid(int h) { return h >= 1 && h <= MAXPIPES && pipes[h - 1].used; }
+
+int ConnectNamedPipe(int h, void *overlapped)
+{
+    if (!valid(h)) return 0;
+    do pipes[h - 1].client = accept(pipes[h - 1].listener, 0, 0);
+    while (pipes[h - 1].client < 0 && errno == EINTR);
+    return pipes[h - 1].client >= 0;
+}
+
+/* One message: what the client wrote, read until it pauses or the buffer is full. */
+int ReadFile(int h, unsigned char *buf, int size, int *read, void *overlapped)
+{
+    struct pollfd p;
+    int n, got = 0;
+    *read = 0;
+    if (!valid(h) || pipes[h - 1].client < 0) return 0;
+    p.fd = pipes[h - 1].client;
+    p.events = POLLIN;
+    while (got < size) {
+        n = recv(p.fd, buf + got, size - got, 0);
+        if (n < 0 && errno == EINTR) continue;
+        if (n <= 0) break;
+        got += n;
+        if (poll(&p, 1, 50) <= 0) break;
+    }
+    *read = got;
+    return got > 0;
+}
+
+int WriteFile(int h, const unsigned char *buf, int size, int *written, void *overlapped)
+{
+    int n, sent = 0;
+    *written = 0;
+    if (!valid(h) || pipes[h - 1].client < 0) return 0;
+    while (sent < size) {
+        n = send(pipes[h - 1].client, buf + sent, size - sent, MSG_NOSIGNAL);
+        if (n < 0 && errno == EINTR) continue;
+        if (n <= 0) break;
+        sent += n;
+    }
+    *written = sent;
+    return sent == size;
+}
+
+int FlushFileBuffers(int h) { return valid(h); }
+
+int DisconnectNamedPipe(int h)
+{
+    if (!valid(h)) return 0;
+    if (pipes[h - 1].client >= 0) close(pipes[h - 1].client);
+    pipes[h - 1].client = -1;
+    return 1;
+}
+
+int CloseHandle(int h)
+{
+    if (h >= EVENTBASE) return 1;
+    if (!valid(h)) return 0;
+    DisconnectNamedPipe(h);
+    close(pipes[h - 1].listener);
+    unlink(pipes[h - 1].path);
+    pipes[h - 1].used = 0;
+    return 1;
+}
+
+int CallNamedPipeA(const char *name, const void *in, int inSize, void *out, int outSize,
+                   int *read, int timeout)
+{
+    struct sockaddr_un a;
+    int fd, n, got = 0;
+    *read = 0;
+    if ((fd = socket_address(name, &a)) < 0) return 0;
+    if (connect(fd, (struct sockaddr *)&a, sizeof a) < 0 ||
+        send(fd, in, inSize, MSG_NOSIGNAL) != inSize) { close(fd); return 0; }
+    while (got < outSize && (n = recv(fd, (char *)out + got, outSize - got, 0)) > 0) got += n;
+    *read = got;
+    close(fd);
+    return 1;
+}
+
+void *CreateEventA(void *attributes, int manualReset, int initialState, const char *name)
+{
+    return (void *)(long)(EVENTBASE + events++);
+}
+
+int WaitForSingleObject(void *handle, int milliseconds)
+{
+    struct timespec t = { milliseconds / 1000, (milliseconds % 1000) * 1000000L };
+    while (nanosleep(&t, &t) < 0 && errno == EINTR) ;
+    return WAIT_TIMEOUT;
+}
+
+int GetCurrentThreadId(void) { return (int)syscall(SYS_gettid); }
+
+/* No Windows executable can be examined here. */
+int GetBinaryType(const char *appName, int *binaryType) { return 0; }
