@@ -1,6 +1,6 @@
 /* Stand-in for LaoKey8.dll, the keyboard-mapping engine BrireLor declares. It keeps the
  * program's mode word (the MD_ bits of Declarations.vb), the mapping switch and the hotkey,
- * copies add-in files shipped beside it into the user's Office folders, and refuses every
+ * signals the "UpdateLaoKeyTaskBarIcon" event when the state changes, copies add-in files shipped beside it into the user's Office folders, and refuses every
  * licence key. No keyboard is mapped. */
 #define _GNU_SOURCE
 #include <dlfcn.h>
@@ -24,10 +24,29 @@ int EnableMapping(int enable) { mapping = enable != 0; return 1; }
 int SetHotkey(int key) { hotkey = key; return 1; }
 int GetState(void) { return state; }
 
+/* Signals the named event of the kernel32 stand-in beside this library, as the engine tells the
+ * tray icon to update. */
+static void SignalUpdate(void)
+{
+    Dl_info info;
+    char dir[4096], path[4200];
+    void *lib, *(*open)(int, int, const char *), *h;
+    int (*set)(void *);
+    if (!dladdr((void *)SignalUpdate, &info) || !info.dli_fname) return;
+    snprintf(dir, sizeof dir, "%s", info.dli_fname);
+    snprintf(path, sizeof path, "%s/libkernel32.so", dirname(dir));
+    if (!(lib = dlopen(path, RTLD_LAZY))) return;
+    open = (void *(*)(int, int, const char *))dlsym(lib, "OpenEventA");
+    set = (int (*)(void *))dlsym(lib, "SetEvent");
+    if (open && set && (h = open(2, 0, "UpdateLaoKeyTaskBarIcon"))) set(h);
+}
+
 /* The bits of mask take the values of those bits in value. */
 int SetState(int value, int mask)
 {
+    int old = state;
     state = (state & ~mask) | (value & mask);
+    if (state != old) SignalUpdate();
     return state;
 }
 

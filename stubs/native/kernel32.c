@@ -1,9 +1,11 @@
 /* Stand-in for the kernel32.dll calls BrireLor makes. Named pipes are served over the Unix
  * socket that .NET's NamedPipeClientStream uses on Mono ($TMPDIR/CoreFxPipe_<name>, /tmp/
- * when TMPDIR is unset), so TCPLink and any .NET client reach BrireLor's pipe server. Events
- * are never signalled here, so a wait runs out its timeout. */
+ * when TMPDIR is unset), so TCPLink and any .NET client reach BrireLor's pipe server. Named
+ * auto-reset events: a wait ends when SetEvent signals (LaoKey8 does on a state change) or
+ * runs out its timeout. */
 #define _GNU_SOURCE
 #include <errno.h>
+#include <pthread.h>
 #include <poll.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -19,7 +21,10 @@
 #define WAIT_TIMEOUT 258
 
 static struct { int used, listener, client; char path[108]; } pipes[MAXPIPES];
+#define MAXEVENTS 16
+static struct { char name[256]; int signaled; } eventlist[MAXEVENTS];
 static int events;
+static pthread_mutex_t eventlock = PTHREAD_MUTEX_INITIALIZER;
 
 static void socket_path(const char *name, char *path, size_t size)
 {
@@ -136,16 +141,52 @@ int CallNamedPipeA(const char *name, const void *in, int inSize, void *out, int 
     return 1;
 }
 
-void *CreateEventA(void *attributes, int manualReset, int initialState, const char *name)
+void *OpenEventA(int access, int inherit, const char *name)
 {
-    return (void *)(long)(EVENTBASE + events++);
+    int i;
+    for (i = 0; i < events; i++)
+        if (name && !strcmp(eventlist[i].name, name)) return (void *)(long)(EVENTBASE + i);
+    return 0;
 }
 
+void *CreateEventA(void *attributes, int manualReset, int initialState, const char *name)
+{
+    void *h;
+    pthread_mutex_lock(&eventlock);
+    if (!(h = OpenEventA(0, 0, name)) && events < MAXEVENTS) {
+        snprintf(eventlist[events].name, sizeof eventlist[events].name, "%s", name ? name : "");
+        eventlist[events].signaled = initialState != 0;
+        h = (void *)(long)(EVENTBASE + events++);
+    }
+    pthread_mutex_unlock(&eventlock);
+    return h;
+}
+
+int SetEvent(void *handle)
+{
+    int i = (int)(long)handle - EVENTBASE;
+    if (i < 0 || i >= events) return 0;
+    pthread_mutex_lock(&eventlock);
+    eventlist[i].signaled = 1;
+    pthread_mutex_unlock(&eventlock);
+    return 1;
+}
+
+/* Waits in short steps, so that a signal (the runtime stopping this thread) ends the wait. */
 int WaitForSingleObject(void *handle, int milliseconds)
 {
-    struct timespec t = { milliseconds / 1000, (milliseconds % 1000) * 1000000L };
-    while (nanosleep(&t, &t) < 0 && errno == EINTR) ;
-    return WAIT_TIMEOUT;
+    int i = (int)(long)handle - EVENTBASE, signaled = 0;
+    struct timespec step = { 0, 20000000L };
+    if (i < 0 || i >= events) return -1;
+    for (;;) {
+        pthread_mutex_lock(&eventlock);
+        signaled = eventlist[i].signaled;
+        eventlist[i].signaled = 0;
+        pthread_mutex_unlock(&eventlock);
+        if (signaled) return 0;
+        if (milliseconds <= 0 || nanosleep(&step, 0) < 0) return WAIT_TIMEOUT;
+        milliseconds -= 20;
+    }
 }
 
 int GetCurrentThreadId(void) { return (int)syscall(SYS_gettid); }
