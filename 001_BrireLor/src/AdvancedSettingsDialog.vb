@@ -271,7 +271,7 @@ Public Class AdvancedSettingsDialog
         'stubbed out currently
     End Sub
 
-    Private Sub xbLogging_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub xbLogging_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xbLogging.Click
         Dim LogPath As String
 
         If xbLogging.Checked Then
@@ -287,7 +287,7 @@ Public Class AdvancedSettingsDialog
         End If
     End Sub
 
-    Private Sub btnViewLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnViewLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnViewLog.Click
         Dim frm As New frmLogView
         frm.ShowDialog()
         frm.Close()
