@@ -10,5 +10,5 @@ case "$part" in
 esac
 [ -f "$exe" ] || { echo "$exe is missing: run build.sh first"; exit 1; }
 [ "$part" = BrireLor ] && bash 001_BrireLor/data/install.sh
-export MONO_IOMAP=all PATH="$(pwd)/stubs/bin:$PATH"
+export MONO_WINFORMS_XIM_STYLE=disabled MONO_IOMAP=all PATH="$(pwd)/stubs/bin:$PATH"
 if [ -n "${DISPLAY:-}" ]; then exec mono "$exe" "${@:2}"; else exec xvfb-run -a mono "$exe" "${@:2}"; fi

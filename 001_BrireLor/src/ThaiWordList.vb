@@ -154,6 +154,8 @@ Friend Class ThaiWordList
     Private Sub ListLao(ByVal ns As Integer)
         ' fill the tlTable with the Lao entries corresponding selected Thai
         ' list Lao words for currently selected Thai word
+        ' Filling the Thai list at load selects its first word before the Lao adapter exists.
+        If tlAdapter Is Nothing Then Exit Sub
         lbDirty.Visible = False
         RecordDirty = False
         ' This also resets the baseline that OnRowUpdated compares against.
@@ -369,10 +371,12 @@ Friend Class ThaiWordList
             ' EndEdit pushes the grid edit into tlTable before Update writes it. A failed Update
             ' is ignored, so the row stays changed in tlTable and is sent again by the next
             ' Update.
-            If LaoWords.IsCurrentRowDirty Then
+            ' An edit already committed to the cell leaves the row clean but its change pending
+            ' in tlTable, so the edit is ended first and any change is saved.
+            tlBindingSource.EndEdit()
+            If LaoWords.IsCurrentRowDirty Or tlTable.GetChanges() IsNot Nothing Then
                 ' this is a new entry or an edit to an existing entry
                 ' validate it before updating
-                tlBindingSource.EndEdit()
                 Try
                     tlAdapter.Update(tlTable)
                 Catch
@@ -859,8 +863,8 @@ Friend Class ThaiWordList
     End Sub
 
     Private Sub cbThai_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbThai.LostFocus
-        ' restore the prior input language
-        System.Windows.Forms.InputLanguage.CurrentInputLanguage = lgPrior
+        ' restore the prior input language (the default one when no Thai language was switched to)
+        System.Windows.Forms.InputLanguage.CurrentInputLanguage = If(lgPrior, System.Windows.Forms.InputLanguage.DefaultInputLanguage)
     End Sub
 
     Private Sub cbThai_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbThai.SelectedIndexChanged
