@@ -62,11 +62,16 @@ int CreateNamedPipeA(const char *name, int openMode, int pipeMode, int maxInstan
 
 static int valid(int h) { return h >= 1 && h <= MAXPIPES && pipes[h - 1].used; }
 
+/* Waits for a client in poll(), which a signal interrupts: the runtime stopping this thread
+ * (at exit) then gets it back, and the call fails as an interrupted Windows call would. */
 int ConnectNamedPipe(int h, void *overlapped)
 {
+    struct pollfd p;
     if (!valid(h)) return 0;
-    do pipes[h - 1].client = accept(pipes[h - 1].listener, 0, 0);
-    while (pipes[h - 1].client < 0 && errno == EINTR);
+    p.fd = pipes[h - 1].listener;
+    p.events = POLLIN;
+    if (poll(&p, 1, -1) <= 0) return 0;
+    pipes[h - 1].client = accept(pipes[h - 1].listener, 0, 0);
     return pipes[h - 1].client >= 0;
 }
 
