@@ -194,6 +194,8 @@ Module InstallScript
     End Function
 
     Public Function Quoted(ByVal s As String) As String
+        ' A trailing backslash is doubled so that it does not escape the closing quote.
+        If s.EndsWith("\") Then s &= "\"
         Return """" & s & """"
     End Function
 End Module

@@ -33,6 +33,17 @@ Public Class TCPConfig
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono's MaskedTextBox never raises TypeValidationCompleted, so there leaving the box runs the
+    ''' same check.
+    ''' </summary>
+    Private Sub mtbPort_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mtbPort.Validating
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return
+        Dim args As New TypeValidationEventArgs(mtbPort.ValidatingType, True, Nothing, "")
+        mtbPort_TypeValidationCompleted(sender, args)
+        e.Cancel = args.Cancel
+    End Sub
+
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim p As Integer
         Try
