@@ -16,6 +16,7 @@ Public Class Setup
     Friend Shared Server As Global.BrireLor.BrireLor
 
     Public Sub New()
+        Initialization.Info = New SupplierInfo()
         Initialization.Options = New Settings
         Initialization.Options.Load()
         Initialization.StoreSortPatterns()
