@@ -26,7 +26,7 @@ Friend Class DialogAnswer
             If button Is Nothing Then Continue For
             Captions.Add(f.Text)
             If FileName IsNot Nothing Then
-                Dim box As ComboBox = Find(Of ComboBox)(f, Function(c) True)
+                Dim box As ComboBox = Find(Of ComboBox)(f, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                 If box IsNot Nothing Then box.Text = FileName
             End If
             Answers.Dequeue()

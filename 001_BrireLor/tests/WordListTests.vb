@@ -1,0 +1,89 @@
+Imports System.Reflection
+
+''' <summary>
+''' The Lao and Thai-Lao word list screens, through their own handlers and dialogs.
+''' </summary>
+<Collection("BrireLor")>
+Public Class WordListTests
+
+    Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
+        Return CType(target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target), T)
+    End Function
+
+    <Fact>
+    Public Sub InsertionNeedsTwoCharactersOfAForm()
+        Dim list As New WordList
+        list.Show()
+        Try
+            Dim combo As ComboBox = Field(Of ComboBox)(list, "_List")
+            For Each t In {New With {.s = "ກ", .ok = False}, New With {.s = "ເກ", .ok = True}, New With {.s = "ກະ", .ok = True},
+                           New With {.s = "ກກ", .ok = False}, New With {.s = "ກາງ", .ok = True}}
+                combo.Text = t.s
+                Assert.Equal(t.ok, CBool(DialogAnswer.CallPrivate(list, "EnableInsertion", t.s)))
+            Next
+        Finally
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImportsExportsAndFiltersUserWords()
+        Dim file As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(file, {"Lao word" & vbTab & "Lao syllables", "not Lao", "ກາງຄືນ", "ລາວ", "ເມືອງລາວ" & vbTab & vbTab & vbTab & vbTab & "*"})
+        Dim list As New WordList
+        list.Show()
+        Try
+            ' Two added; the built-in ລາວ is skipped; the header and the non-Lao line are passed over.
+            Using answer As New DialogAnswer(file, "Open", "OK")
+                DialogAnswer.CallPrivate(list, "btnImport_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(2, answer.Captions.Count)
+            End Using
+            Dim rows As DataTable = Field(Of DataSet)(list, "dbDataSet").Tables(0)
+            Field(Of RadioButton)(list, "_rbUser").Checked = True
+            Assert.Equal(2, rows.Rows.Count)
+            ' All entries from ເ: the old spelling shows only with its box.
+            Field(Of RadioButton)(list, "_rbAll").Checked = True
+            DialogAnswer.CallPrivate(list, "ReloadList", "ເມືອງ", True)
+            Assert.Equal(1, rows.Rows.Count)
+            Field(Of CheckBox)(list, "_xbOld").Checked = True
+            Assert.Equal(2, rows.Rows.Count)
+            ' Export writes them as import reads them, and removes them when asked.
+            IO.File.Delete(file)
+            Using answer As New DialogAnswer(file, "Save", "Yes", "OK")
+                DialogAnswer.CallPrivate(list, "btnExport_Click", Nothing, EventArgs.Empty)
+            End Using
+            Dim lines() As String = IO.File.ReadAllLines(file)
+            Assert.Equal(3, lines.Length)
+            Assert.Equal("ກາງຄືນ" & vbTab & "ກາງ" & ChrW(&H200B) & "ຄືນ" & vbTab & "x01.00.04.03.0.00x03.00.13.07.0.00" & vbTab & "x01.00.03.04.0.00x03.00.07.13.0.00" & vbTab & vbTab, lines(1))
+            Assert.EndsWith(vbTab & "*" & vbTab, lines(2))
+            Field(Of RadioButton)(list, "_rbUser").Checked = True
+            Assert.Equal(0, rows.Rows.Count)
+        Finally
+            list.Close()
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThaiLaoGridSavesAndAddsTheLaoWord()
+        Dim form As New ThaiWordList
+        Try
+            form.SetThai("ไทย")
+            Dim table As DataTable = Field(Of DataTable)(form, "tlTable")
+            Dim adapter As Object = GetType(ThaiWordList).GetField("tlAdapter", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+            Assert.Equal(1, table.Rows.Count)
+            table.Rows.Add("ไทย", "ປະເທດໄທ", "Thailand", "Names", False)
+            adapter.Update(table)
+            ' The new row reached the word list, and its Lao word the user list.
+            Assert.Equal("ໄທ,ປະເທດໄທ", ThaiDictionary.Dict("ไทย"))
+            Assert.True(LaoDictionary.UserWord("ປະເທດໄທ"))
+            table.Rows(1).Delete()
+            adapter.Update(table)
+            Assert.Equal("ໄທ", ThaiDictionary.Dict("ไทย"))
+        Finally
+            Setup.Server.DeleteWord("ປະເທດໄທ")
+            form.Close()
+        End Try
+    End Sub
+
+End Class
