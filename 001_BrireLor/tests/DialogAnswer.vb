@@ -49,6 +49,13 @@ Friend Class DialogAnswer
     End Sub
 
     ''' <summary>
+    ''' Reads a private field of the program's forms.
+    ''' </summary>
+    Friend Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
+        Return CType(target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target), T)
+    End Function
+
+    ''' <summary>
     ''' Calls a private method of the program, as its event wiring does.
     ''' </summary>
     Friend Shared Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object

@@ -6,10 +6,6 @@ Imports System.Reflection
 <Collection("BrireLor")>
 Public Class ScreenTests
 
-    Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
-        Return CType(target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target), T)
-    End Function
-
     <Fact>
     Public Sub LaoAndWrapSwitchesSetStateAndTray()
         Dim prior As Integer = Initialization.GetLaoKeyState()
@@ -65,9 +61,9 @@ Public Class ScreenTests
         Dim dialog As New AdvancedSettingsDialog
         dialog.Show()
         Try
-            Dim hotkey As ComboBox = Field(Of ComboBox)(dialog, "_cbHotkey")
-            Dim ctrl As CheckBox = Field(Of CheckBox)(dialog, "_xbCtrl1")
-            Dim alt As CheckBox = Field(Of CheckBox)(dialog, "_xbAlt1")
+            Dim hotkey As ComboBox = DialogAnswer.Field(Of ComboBox)(dialog, "_cbHotkey")
+            Dim ctrl As CheckBox = DialogAnswer.Field(Of CheckBox)(dialog, "_xbCtrl1")
+            Dim alt As CheckBox = DialogAnswer.Field(Of CheckBox)(dialog, "_xbAlt1")
             ' Ctrl+Pause, then a letter without Ctrl or Alt: refused, the hotkey stays.
             Using answer As New DialogAnswer(Nothing, "OK", "OK")
                 hotkey.SelectedIndex = 0 : ctrl.Checked = True : alt.Checked = False

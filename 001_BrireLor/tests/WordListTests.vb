@@ -6,16 +6,12 @@ Imports System.Reflection
 <Collection("BrireLor")>
 Public Class WordListTests
 
-    Private Shared Function Field(Of T)(ByVal target As Object, ByVal name As String) As T
-        Return CType(target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target), T)
-    End Function
-
     <Fact>
     Public Sub InsertionNeedsTwoCharactersOfAForm()
         Dim list As New WordList
         list.Show()
         Try
-            Dim combo As ComboBox = Field(Of ComboBox)(list, "_List")
+            Dim combo As ComboBox = DialogAnswer.Field(Of ComboBox)(list, "_List")
             For Each t In {New With {.s = "ກ", .ok = False}, New With {.s = "ເກ", .ok = True}, New With {.s = "ກະ", .ok = True},
                            New With {.s = "ກກ", .ok = False}, New With {.s = "ກາງ", .ok = True}}
                 combo.Text = t.s
@@ -38,14 +34,14 @@ Public Class WordListTests
                 DialogAnswer.CallPrivate(list, "btnImport_Click", Nothing, EventArgs.Empty)
                 Assert.Equal(2, answer.Captions.Count)
             End Using
-            Dim rows As DataTable = Field(Of DataSet)(list, "dbDataSet").Tables(0)
-            Field(Of RadioButton)(list, "_rbUser").Checked = True
+            Dim rows As DataTable = DialogAnswer.Field(Of DataSet)(list, "dbDataSet").Tables(0)
+            DialogAnswer.Field(Of RadioButton)(list, "_rbUser").Checked = True
             Assert.Equal(2, rows.Rows.Count)
             ' All entries from ເ: the old spelling shows only with its box.
-            Field(Of RadioButton)(list, "_rbAll").Checked = True
+            DialogAnswer.Field(Of RadioButton)(list, "_rbAll").Checked = True
             DialogAnswer.CallPrivate(list, "ReloadList", "ເມືອງ", True)
             Assert.Equal(1, rows.Rows.Count)
-            Field(Of CheckBox)(list, "_xbOld").Checked = True
+            DialogAnswer.Field(Of CheckBox)(list, "_xbOld").Checked = True
             Assert.Equal(2, rows.Rows.Count)
             ' Export writes them as import reads them, and removes them when asked.
             IO.File.Delete(file)
@@ -56,7 +52,7 @@ Public Class WordListTests
             Assert.Equal(3, lines.Length)
             Assert.Equal("ກາງຄືນ" & vbTab & "ກາງ" & ChrW(&H200B) & "ຄືນ" & vbTab & "x01.00.04.03.0.00x03.00.13.07.0.00" & vbTab & "x01.00.03.04.0.00x03.00.07.13.0.00" & vbTab & vbTab, lines(1))
             Assert.EndsWith(vbTab & "*" & vbTab, lines(2))
-            Field(Of RadioButton)(list, "_rbUser").Checked = True
+            DialogAnswer.Field(Of RadioButton)(list, "_rbUser").Checked = True
             Assert.Equal(0, rows.Rows.Count)
         Finally
             list.Close()
@@ -69,8 +65,8 @@ Public Class WordListTests
         Dim form As New ThaiWordList
         Try
             form.SetThai("ไทย")
-            Dim table As DataTable = Field(Of DataTable)(form, "tlTable")
-            Dim adapter As Object = GetType(ThaiWordList).GetField("tlAdapter", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+            Dim table As DataTable = DialogAnswer.Field(Of DataTable)(form, "tlTable")
+            Dim adapter As Object = DialogAnswer.Field(Of Object)(form, "tlAdapter")
             Assert.Equal(1, table.Rows.Count)
             table.Rows.Add("ไทย", "ປະເທດໄທ", "Thailand", "Names", False)
             adapter.Update(table)
