@@ -61,6 +61,45 @@ Public Class WordListTests
     End Sub
 
     <Fact>
+    Public Sub AddsAskingAboutSpellingAndShowsProperties()
+        Dim list As New WordList
+        list.Show()
+        Dim combo As ComboBox = DialogAnswer.Field(Of ComboBox)(list, "_List")
+        Try
+            ' A word that breaks the spelling rules is added only when confirmed.
+            Assert.Contains("?", Romanization.RomanizeSyllables("ກ່ກ່"))
+            combo.Text = "ກ່ກ່"
+            Using answer As New DialogAnswer(Nothing, "No")
+                DialogAnswer.CallPrivate(list, "btnAdd_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(1, answer.Captions.Count)
+            End Using
+            Assert.False(LaoDictionary.UserWord("ກ່ກ່"))
+            combo.Text = "ກາງຄືນ"
+            DialogAnswer.CallPrivate(list, "btnAdd_Click", Nothing, EventArgs.Empty)
+            Assert.True(LaoDictionary.UserWord("ກາງຄືນ"))
+            ' Properties shows the word's split, sort-as and romanization, and saves a change.
+            Dim rows As DataTable = DialogAnswer.Field(Of DataSet)(list, "dbDataSet").Tables(0)
+            Dim row As DataRow = rows.Select("tword = 'ກາງຄືນ'")(0)
+            Using properties As New WordProperties(row)
+                Assert.Equal("ກາງ-ຄືນ", properties.tbSplit.Text)
+                Assert.Equal("ກາງ-ຄືນ", properties.tbSort.Text)
+                Assert.Equal("kaang" & ChrW(&HAD) & "khueen", properties.tbRoman.Text)
+                properties.xbOld.Checked = True
+                DialogAnswer.CallPrivate(properties, "btnSave_Click", Nothing, EventArgs.Empty)
+            End Using
+            Assert.True(CBool(row("oldsp")))
+            Assert.Equal("ກາງ" & ChrW(&HAD) & "ຄືນ", row("splitword"))
+        Finally
+            Using connect = Initialization.ConnectCyteNexDatabase(False)
+                connect.Open()
+                LaoDictionary.DeleteWordFromUserList("ກາງຄືນ", connect)
+                LaoDictionary.DeleteWordFromUserList("ກ່ກ່", connect)
+            End Using
+            list.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ThaiLaoGridSavesAndAddsTheLaoWord()
         Dim form As New ThaiWordList
         Try
