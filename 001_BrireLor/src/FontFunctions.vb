@@ -85,18 +85,18 @@ Module FontFunctions
     End Function
 
     Public Function ToUnicode(ByVal s As String, ByVal Code As Integer) As String
-        Return Convert(s, Code, FromLegacy)
+        Return Recode(s, Code, FromLegacy)
     End Function
 
     Public Function ToOldCode(ByVal s As String, ByVal Code As Integer) As String
-        Return Convert(s, Code, ToLegacy)
+        Return Recode(s, Code, ToLegacy)
     End Function
 
     ''' <summary>
     ''' Code 0, or a code with no table, leaves the text unchanged; characters outside the table
     ''' pass through.
     ''' </summary>
-    Private Function Convert(ByVal s As String, ByVal Code As Integer, ByVal Tables() As Dictionary(Of Char, Char)) As String
+    Private Function Recode(ByVal s As String, ByVal Code As Integer, ByVal Tables() As Dictionary(Of Char, Char)) As String
         If Code < 1 Or Code > 3 OrElse Tables(Code) Is Nothing Then Return s
         Dim sb As New System.Text.StringBuilder(s.Length)
         Dim c2 As Char
