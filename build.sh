@@ -3,7 +3,6 @@
 # Last line: "N passed, N failed".
 set -euo pipefail
 cd "$(dirname "$0")"
-root=$(pwd)
 
 need=()
 for c in mono:mono-complete xvfb-run:xvfb xauth:xauth gcc:gcc sqlite3:sqlite3; do
@@ -18,8 +17,8 @@ fi
 parts=(001_BrireLor/src/BrireLor.vbproj 002_TCPLink/src/TCPLink.vbproj)
 tests=(001_BrireLor/tests/BrireLor.Tests.vbproj 002_TCPLink/tests/TCPLink.Tests.vbproj)
 for p in "${parts[@]}" "${tests[@]}"; do
-  dotnet build -nologo -v q "$p" | grep -E "error|Warn|Error" || true
-  [ "${PIPESTATUS[0]}" -eq 0 ] || { echo "build failed: $p"; exit 1; }
+  out=$(dotnet build -nologo -v q "$p" 2>&1) || { echo "$out"; echo "build failed: $p"; exit 1; }
+  echo "$out" | grep -E " error | warning " | sort -u || true
 done
 
 # Native stand-ins, beside each exe and test assembly.
