@@ -782,6 +782,12 @@ Public Class BrireLor
 
     Private Sub UpdateTaskbarMenu()
 
+        ' WaitForUpdate calls this from its own thread: the tray is updated on the form's thread.
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf UpdateTaskbarMenu))
+            Exit Sub
+        End If
+
         ' Check the icon picture according to option selected.
 
         Dim keyState As Integer = GetLaoKeyState()

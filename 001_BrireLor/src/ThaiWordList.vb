@@ -905,6 +905,11 @@ Friend Class ThaiWordList
 
         ' Switch to add new Thai word
         currentThai = cbThai.Text
+        ' The table gives the new row the same defaults, for a grid that raises no
+        ' DefaultValuesNeeded (Mono's).
+        tlTable.Columns("Thai").DefaultValue = currentThai
+        tlTable.Columns("Source").DefaultValue = "Main"
+        tlTable.Columns("dflt").DefaultValue = tlTable.Rows.Count = 0
 
         btnAdd.Enabled = False
 
