@@ -38,7 +38,11 @@ Namespace Global.System.Data.OleDb
         Public Sub Open()
             Inner.Open()
             If BooleanColumns IsNot Nothing Then Return
-            BooleanColumns = New List(Of String)
+            SyncLock Schemas
+                If Schemas.TryGetValue(Inner.DataSource, BooleanColumns) Then Return
+                BooleanColumns = New List(Of String)
+                Schemas.Add(Inner.DataSource, BooleanColumns)
+            End SyncLock
             Dim tables As New List(Of String)
             Using cmd As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table'", Inner), r As SqliteDataReader = cmd.ExecuteReader
                 While r.Read : tables.Add(r.GetString(0)) : End While
@@ -53,9 +57,10 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ''' <summary>
-        ''' The BOOLEAN columns of the database, read at the first Open.
+        ''' The BOOLEAN columns of the database, read at the first Open of its file.
         ''' </summary>
         Friend BooleanColumns As List(Of String)
+        Private Shared Schemas As New Dictionary(Of String, List(Of String))
 
         Public Sub Close()
             Inner.Close()
