@@ -26,6 +26,7 @@ Namespace Global.System.Data.OleDb
                 Dim kv() As String = part.Split(New Char() {"="c}, 2)
                 If kv.Length = 2 AndAlso kv(0).Trim.Equals("Data Source", StringComparison.OrdinalIgnoreCase) Then dataSource = kv(1).Trim.Replace("\", "/")
             Next
+            DataFile = dataSource
             Inner = New SqliteConnection("Data Source=" & dataSource & ";FailIfMissing=True")
         End Sub
 
@@ -37,23 +38,22 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Open()
             Inner.Open()
-            If BooleanColumns IsNot Nothing Then Return
             SyncLock Schemas
-                If Schemas.TryGetValue(Inner.DataSource, BooleanColumns) Then Return
+                If Schemas.TryGetValue(DataFile, BooleanColumns) Then Return
                 BooleanColumns = New List(Of String)
-                Schemas.Add(Inner.DataSource, BooleanColumns)
-            End SyncLock
-            Dim tables As New List(Of String)
-            Using cmd As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table'", Inner), r As SqliteDataReader = cmd.ExecuteReader
-                While r.Read : tables.Add(r.GetString(0)) : End While
-            End Using
-            For Each table As String In tables
-                Using cmd As New SqliteCommand("PRAGMA table_info(" & table & ")", Inner), r As SqliteDataReader = cmd.ExecuteReader
-                    While r.Read
-                        If r.GetString(2).ToUpper = "BOOLEAN" Then BooleanColumns.Add(r.GetString(1))
-                    End While
+                Dim tables As New List(Of String)
+                Using cmd As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table'", Inner), r As SqliteDataReader = cmd.ExecuteReader
+                    While r.Read : tables.Add(r.GetString(0)) : End While
                 End Using
-            Next
+                For Each table As String In tables
+                    Using cmd As New SqliteCommand("PRAGMA table_info(" & table & ")", Inner), r As SqliteDataReader = cmd.ExecuteReader
+                        While r.Read
+                            If r.GetString(2).ToUpper = "BOOLEAN" Then BooleanColumns.Add(r.GetString(1))
+                        End While
+                    End Using
+                Next
+                Schemas.Add(DataFile, BooleanColumns)
+            End SyncLock
         End Sub
 
         ''' <summary>
@@ -61,6 +61,7 @@ Namespace Global.System.Data.OleDb
         ''' </summary>
         Friend BooleanColumns As List(Of String)
         Private Shared Schemas As New Dictionary(Of String, List(Of String))
+        Private DataFile As String
 
         Public Sub Close()
             Inner.Close()
