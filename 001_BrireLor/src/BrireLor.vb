@@ -377,7 +377,7 @@ Public Class BrireLor
 
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Send the termination marker to the request pipe.
 
@@ -782,9 +782,10 @@ Public Class BrireLor
 
     Private Sub UpdateTaskbarMenu()
 
-        ' WaitForUpdate calls this from its own thread: the tray is updated on the form's thread.
+        ' WaitForUpdate calls this from its own thread: the tray is updated on the form's thread,
+        ' while the form has one (not after Close).
         If Me.InvokeRequired Then
-            Me.Invoke(New MethodInvoker(AddressOf UpdateTaskbarMenu))
+            If Me.IsHandleCreated Then Me.Invoke(New MethodInvoker(AddressOf UpdateTaskbarMenu))
             Exit Sub
         End If
 

@@ -94,6 +94,22 @@ Public Class PipeTests
     End Sub
 
     <Fact>
+    Public Sub ACollectionWhileTheServerWaitsRunsNoRequestAgain()
+        ' Mono stops every thread with a signal at a collection; the waiting server must go on
+        ' waiting, not re-run the set request with empty text.
+        Dim before As String = Setup.Pipe("X"c, 11, "")
+        Try
+            Setup.Pipe("Y"c, 11, "Phetsarath OT")
+            Threading.Thread.Sleep(300)
+            GC.Collect()
+            Threading.Thread.Sleep(300)
+            Assert.Equal("Phetsarath OT", Setup.Pipe("X"c, 11, ""))
+        Finally
+            Setup.Pipe("Y"c, 11, before)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MeterRefusesWhenNotOpen()
         Assert.Equal("OK", Setup.Pipe("M"c, 0, "Converting"))
         Assert.Equal("Cancel", Setup.Pipe("M"c, 0, "50"))

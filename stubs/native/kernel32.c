@@ -62,16 +62,13 @@ int CreateNamedPipeA(const char *name, int openMode, int pipeMode, int maxInstan
 
 static int valid(int h) { return h >= 1 && h <= MAXPIPES && pipes[h - 1].used; }
 
-/* Waits for a client in poll(), which a signal interrupts: the runtime stopping this thread
- * (at exit) then gets it back, and the call fails as an interrupted Windows call would. */
+/* Waits until a client connects, as Windows does: Mono stops every thread with a signal at
+ * each collection, and the interrupted wait is resumed. */
 int ConnectNamedPipe(int h, void *overlapped)
 {
-    struct pollfd p;
     if (!valid(h)) return 0;
-    p.fd = pipes[h - 1].listener;
-    p.events = POLLIN;
-    if (poll(&p, 1, -1) <= 0) return 0;
-    pipes[h - 1].client = accept(pipes[h - 1].listener, 0, 0);
+    do pipes[h - 1].client = accept(pipes[h - 1].listener, 0, 0);
+    while (pipes[h - 1].client < 0 && errno == EINTR);
     return pipes[h - 1].client >= 0;
 }
 
@@ -79,7 +76,7 @@ int ConnectNamedPipe(int h, void *overlapped)
 int ReadFile(int h, unsigned char *buf, int size, int *read, void *overlapped)
 {
     struct pollfd p;
-    int n, got = 0;
+    int n, ready, got = 0;
     *read = 0;
     if (!valid(h) || pipes[h - 1].client < 0) return 0;
     p.fd = pipes[h - 1].client;
@@ -89,7 +86,8 @@ int ReadFile(int h, unsigned char *buf, int size, int *read, void *overlapped)
         if (n < 0 && errno == EINTR) continue;
         if (n <= 0) break;
         got += n;
-        if (poll(&p, 1, 50) <= 0) break;
+        while ((ready = poll(&p, 1, 50)) < 0 && errno == EINTR) ;
+        if (ready <= 0) break;
     }
     *read = got;
     return got > 0;
