@@ -9,6 +9,7 @@ for c in mono:mono-complete xvfb-run:xvfb xauth:xauth gcc:gcc sqlite3:sqlite3; d
   command -v "${c%%:*}" >/dev/null || need+=("${c#*:}")
 done
 [ -f /usr/lib/mono/4.5/Mono.Data.Sqlite.dll ] || need+=(mono-complete)
+dpkg -s fonts-thai-tlwg >/dev/null 2>&1 || need+=(fonts-thai-tlwg)  # Thai glyphs for the Thai-Lao list
 if [ ${#need[@]} -gt 0 ]; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
