@@ -5,7 +5,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 
 need=()
-for c in mono:mono-complete xvfb-run:xvfb xauth:xauth gcc:gcc sqlite3:sqlite3; do
+for c in mono:mono-complete csharp:mono-complete xvfb-run:xvfb xauth:xauth gcc:gcc sqlite3:sqlite3; do
   command -v "${c%%:*}" >/dev/null || need+=("${c#*:}")
 done
 [ -f /usr/lib/mono/4.5/Mono.Data.Sqlite.dll ] || need+=(mono-complete)
@@ -28,6 +28,8 @@ for out in 001_BrireLor/src 001_BrireLor/tests; do
     gcc -shared -fPIC -O2 -o "$out/bin/Debug/net48/lib$lib.so" "stubs/native/$lib.c"
   done
 done
+# The help file's stand-in, in BrireLor's folder (its install path).
+cp stubs/help/BrireLor.chm 001_BrireLor/src/bin/Debug/net48/
 bash 001_BrireLor/data/install.sh
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)

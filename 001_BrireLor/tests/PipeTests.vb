@@ -75,7 +75,10 @@ Public Class PipeTests
     <Fact>
     Public Sub PathsVersionAndLicence()
         Assert.Equal(Initialization.CommonDataPath(), Setup.Pipe("D"c, 0, ""))
-        Assert.Equal(Initialization.InstallationPath(), Setup.Pipe("I"c, 0, ""))
+        ' The install step records BrireLor's folder; TCPLink finds the InDesign scripts there.
+        Dim folder As String = Setup.Pipe("I"c, 0, "")
+        Assert.True(IO.File.Exists(folder & "BrireLor.exe"), folder)
+        Assert.Equal(folder, Global.TCPLink.InstallScript.BrireLorInstallPath())
         Assert.Equal("OK", Setup.Pipe("T"c, 0, "anything"))
         Assert.Equal("31", Setup.Pipe("A"c, 2, ""))
         Assert.Matches("^\d+\.\d+\.\d+\.\d+$", Setup.Pipe("A"c, 3, ""))

@@ -155,8 +155,8 @@ Module InstallScript
     Public Function BrireLorInstallPath() As String
         ' The Wow6432Node key is read first, then the native key. InstallPath must end with a
         ' separator because file names are appended directly.
-        Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Wow6432Node\DalroZo\BrireLor")
-        If IsNothing(regKey) Then regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\DalroZo\BrireLor")
+        Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Wow6432Node\LSWin\BrireLor")
+        If IsNothing(regKey) Then regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\LSWin\BrireLor")
         If IsNothing(regKey) Then Return ""
         Dim PathStr As String = regKey.GetValue("InstallPath", "")
         regKey.Close()

@@ -97,17 +97,17 @@ Public Class SetupTests
 
     <Fact>
     Public Sub InstallPathPrefersTheWow6432Key()
-        Dim native As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\DalroZo\BrireLor")
+        Dim native As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\LSWin\BrireLor")
         Dim saved As Object = native.GetValue("InstallPath")
         Try
             native.SetValue("InstallPath", "/opt/native/")
             Assert.Equal("/opt/native/", InstallScript.BrireLorInstallPath())
-            Dim wow As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Wow6432Node\DalroZo\BrireLor")
+            Dim wow As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Wow6432Node\LSWin\BrireLor")
             wow.SetValue("InstallPath", "/opt/wow/")
             wow.Close()
             Assert.Equal("/opt/wow/", InstallScript.BrireLorInstallPath())
         Finally
-            Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Wow6432Node\DalroZo")
+            Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Wow6432Node\LSWin")
             If saved Is Nothing Then native.DeleteValue("InstallPath") Else native.SetValue("InstallPath", saved)
             native.Close()
         End Try
