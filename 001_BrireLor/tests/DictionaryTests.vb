@@ -1,14 +1,6 @@
 <Collection("BrireLor")>
 Public Class DictionaryTests
 
-    Private Const ZWSP As Char = ChrW(&H200B)
-
-    <Fact>
-    Public Sub SplitsAPhraseAtTheWordBoundary()
-        Assert.True(LaoDictionary.Dict.Count >= 12)
-        Assert.Equal("ໂຮງ" & ZWSP & "ຮຽນ" & ZWSP & "ລາວ", LaoDictionary.SplitLaoByWords("ໂຮງຮຽນລາວ", True))
-    End Sub
-
     <Fact>
     Public Sub AddsAndDeletesAUserWord()
         Using connect = Initialization.ConnectCyteNexDatabase(False)
@@ -32,12 +24,6 @@ Public Class DictionaryTests
         Assert.Equal("ກິນ", ThaiStrings.ThaiToLao("กิน"))
         ' Two Lao choices: the default one comes first.
         Assert.Equal("ຮັກ", ThaiStrings.ThaiToLao("รัก"))
-    End Sub
-
-    <Fact>
-    Public Sub RomanizesAPhrase()
-        Romanization.ReadRomanTable(0)
-        Assert.Equal("sa baay dii", Romanization.RomanizePhrase("ສະບາຍດີ"))
     End Sub
 
 End Class

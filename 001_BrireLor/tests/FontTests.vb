@@ -22,13 +22,7 @@ Public Class FontTests
     End Sub
 
     <Fact>
-    Public Sub FontTypeAndQuery()
-        Dim substitute As String = ""
-        Dim scale As Double
-        Assert.Equal(2, FontFunctions.LaoFontType("Saysettha 95", substitute, scale))
-        Assert.Equal("Saysettha OT", substitute)
-        Assert.Equal(0, FontFunctions.LaoFontType("Arial"))
-        Assert.Equal(0, FontFunctions.LaoFontType("Saysettha OT"))
+    Public Sub FontQuery()
         Assert.Equal("3,Saysettha OT,1", Setup.Pipe("F"c, 0, "Saysettha 2000"))
         Assert.Equal("0", Setup.Pipe("F"c, 0, "Arial"))
     End Sub

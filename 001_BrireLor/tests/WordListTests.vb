@@ -100,20 +100,25 @@ Public Class WordListTests
     End Sub
 
     <Fact>
-    Public Sub ThaiLaoGridSavesAndAddsTheLaoWord()
+    Public Sub ThaiLaoGridSavesARowWhenItIsLeft()
         Dim form As New ThaiWordList
+        form.Show()
         Try
             form.SetThai("ไทย")
+            Dim grid As DataGridView = DialogAnswer.Field(Of DataGridView)(form, "_LaoWords")
             Dim table As DataTable = DialogAnswer.Field(Of DataTable)(form, "tlTable")
-            Dim adapter As Object = DialogAnswer.Field(Of Object)(form, "tlAdapter")
             Assert.Equal(1, table.Rows.Count)
-            table.Rows.Add("ไทย", "ປະເທດໄທ", "Thailand", "Names", False)
-            adapter.Update(table)
+            ' Add opens a new row at its Lao cell; leaving the row saves it.
+            DialogAnswer.CallPrivate(form, "btnAdd_Click", Nothing, EventArgs.Empty)
+            grid.CurrentCell.Value = "ປະເທດໄທ"
+            grid.CurrentCell = grid.Rows(0).Cells(1)
             ' The new row reached the word list, and its Lao word the user list.
             Assert.Equal("ໄທ,ປະເທດໄທ", ThaiDictionary.Dict("ไทย"))
             Assert.True(LaoDictionary.UserWord("ປະເທດໄທ"))
+            ' The Delete key deletes the row's entry, then the grid's UserDeletedRow saves it.
+            Dim row As DataGridViewRow = grid.Rows(1)
             table.Rows(1).Delete()
-            adapter.Update(table)
+            DialogAnswer.CallPrivate(form, "LaoWords_UserDeletedRow", grid, New DataGridViewRowEventArgs(row))
             Assert.Equal("ໄທ", ThaiDictionary.Dict("ไทย"))
         Finally
             Setup.Server.DeleteWord("ປະເທດໄທ")
