@@ -24,8 +24,10 @@ Public Class TCPLink
     End Sub
 
     Private Sub TCPLink_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Every close path stops the listener, including the unlicensed one.
+        ' Every close path stops the listener, including the unlicensed one, and removes the
+        ' tray icon (under Mono an icon left to its finalizer can hang the exit).
         CloseTCPListener()
+        TCPIcon.Dispose()
     End Sub
 
     Private Sub TCPIcon_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCPIcon.DoubleClick
