@@ -74,7 +74,7 @@ Partial Class LaoMsg
         Me.MinimizeBox = False
         Me.Name = "LaoMsg"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "CyteNex for Windows Version 8"
+        Me.Text = MYCAPTION
         Me.ResumeLayout(False)
 
     End Sub

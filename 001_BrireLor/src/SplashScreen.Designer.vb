@@ -37,7 +37,7 @@ Partial Class SplashScreen
         Me.lbCaption.Name = "lbCaption"
         Me.lbCaption.Size = New System.Drawing.Size(380, 40)
         Me.lbCaption.TabIndex = 0
-        Me.lbCaption.Text = "CyteNex for Windows Version 8"
+        Me.lbCaption.Text = MYCAPTION
         Me.lbCaption.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lbVersion
@@ -82,7 +82,7 @@ Partial Class SplashScreen
         Me.Name = "SplashScreen"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "CyteNex for Windows Version 8"
+        Me.Text = MYCAPTION
         Me.ResumeLayout(False)
 
     End Sub
