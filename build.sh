@@ -32,6 +32,14 @@ done
 cp stubs/help/BrireLor.chm 001_BrireLor/src/bin/Debug/net48/
 bash 001_BrireLor/data/install.sh
 
+# The tests run on fresh reference databases; the machine's own are put back afterwards.
+dbs=/usr/share/BrireLor
+saved=$(mktemp -d "$dbs/.before-tests.XXXXXX")
+trap 'mv -f "$saved"/*.mdb "$dbs"/ && rmdir "$saved"' EXIT
+trap 'exit 1' INT TERM HUP
+mv "$dbs"/*.mdb "$saved"/
+bash 001_BrireLor/data/install.sh
+
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 export MONO_IOMAP=all
 testhome=$(mktemp -d)
