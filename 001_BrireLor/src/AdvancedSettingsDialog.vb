@@ -26,11 +26,12 @@ Public Class AdvancedSettingsDialog
             ' Reached only while the combo has a selection. If SelectedIndex is -1, because the
             ' saved key was not in Keycode or nothing was picked, the stored hotkey is kept.
             newkey = Keycode(cbHotkey.SelectedIndex)
-            ' Exit Sub leaves the dialog open so the user can pick another key.
-            ' Options.Hyphenation has already been updated by this point.
+            ' Exit Sub leaves the dialog open so the user can pick another key; the hyphenation
+            ' change is undone, so that a close by the title bar does not save half the settings.
             If newkey = 19 Then
                 If xbAlt1.Checked Or xbCtrl1.Checked Then
                     MsgBox("Control+Pause and Alt+Pause cannot be used as a language-switching hotkey. Please select another key combination", MsgBoxStyle.Exclamation, "CyteNex for Windows Version 8")
+                    Options.Hyphenation = OldOptions.Hyphenation
                     Exit Sub
                 End If
             ElseIf cbHotkey.SelectedIndex > 11 Then
@@ -38,6 +39,7 @@ Public Class AdvancedSettingsDialog
                 ' PAUSE and F2-F12 staying at indexes 0-11.
                 If Not (xbAlt1.Checked Or xbCtrl1.Checked) Then
                     MsgBox("[Control] and/or [Alt] must be used when a printable keyboard character is selected as a hotkey.", MsgBoxStyle.Exclamation, "CyteNex for Windows Version 8")
+                    Options.Hyphenation = OldOptions.Hyphenation
                     Exit Sub
                 End If
             End If
@@ -291,6 +293,7 @@ Public Class AdvancedSettingsDialog
         Dim frm As New frmLogView
         frm.ShowDialog()
         frm.Close()
+        frm.Dispose()
     End Sub
 
     Private Sub rbS95_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbS95.Click

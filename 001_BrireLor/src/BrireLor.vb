@@ -154,8 +154,8 @@ Public Class BrireLor
 
             result = ConnectNamedPipe(hPipe, 0)
 
-            ' Read error if the data is 60 Kb or more.
-            result = ReadFile(hPipe, chBuf, BUFFSIZE, cbRead, 0)
+            ' Read error if the data is 60 Kb or more: BUFFSIZE characters are two bytes each.
+            result = ReadFile(hPipe, chBuf, BUFFSIZE * 2, cbRead, 0)
 
             ' If we have the 0xFFFF flag or a quit request, terminate the mapping loop.
             iReq = chBuf(0) And 255

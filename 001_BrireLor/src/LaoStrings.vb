@@ -88,8 +88,9 @@ Module LaoStrings
         For J = 0 To matches.Count - 1
             Dim OrigWord As String = matches(J).Value
             Dim BrokenWord As String = ChrW(&H200B) & BreakAtSyllables(OrigWord)
-            ' Replace changes every occurrence of this text, and the double ZWB becomes one.
-            s = s.Replace(OrigWord, BrokenWord)
+            ' Every occurrence of this whole word is replaced, not the start of a longer word, and
+            ' the double ZWB becomes one.
+            s = Regex.Replace(s, Regex.Escape(OrigWord) & "(?!\p{IsLao})", BrokenWord)
 
         Next J
 
@@ -277,9 +278,9 @@ Module LaoStrings
         If s = "" Or s = "-" Then Return "x00.00.00.00.0.00"
         Dim C As UInteger
         If s = "" Then C = 0 Else C = Asc(s)
-        ' Only the first character's code goes in. "00" pads to two digits but does not cap, so
-        ' codes from 100 up give three. E.g. "A1" gives "x99.65.00.00.0.00".
-        Return "x99." & C.ToString("00") & ".00.00.0.00"
+        ' Only the first character's code goes in, padded to three digits so that codes from 100 up
+        ' sort after lower ones. E.g. "A1" gives "x99.065.00.00.0.00".
+        Return "x99." & C.ToString("000") & ".00.00.0.00"
 
     End Function
     'EXPORT: Get the key for LaoDictionary sort of a Lao syllable or phrase

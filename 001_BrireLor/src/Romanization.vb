@@ -69,40 +69,42 @@ Module Romanization
         oleDbConnection1.Open()
         oleDbDataReader1 = oleDbCommand.ExecuteReader()
 
-        Do While oleDbDataReader1.Read()
-            If oleDbDataReader1.GetValue(0) = nTable Then
+        Try
+            Do While oleDbDataReader1.Read()
+                If oleDbDataReader1.GetValue(0) = nTable Then
 
-                RomanizationTable = New RomanTable
+                    RomanizationTable = New RomanTable
 
-                With RomanizationTable
+                    With RomanizationTable
 
-                    .Convention = oleDbDataReader1.GetString(1)
-                    .Phonetic = CBool(oleDbDataReader1.GetValue(2))
-                    For i = 0 To MAXCONS
-                        .Cons(i) = oleDbDataReader1.GetValue(i + 3).ToString
-                    Next
-                    For i = 0 To MAXVOWEL
-                        .Vowel(i) = oleDbDataReader1.GetValue(i + MAXCONS + 4).ToString
-                    Next
-                    For i = 0 To 6
-                        .Tone(i) = oleDbDataReader1.GetValue(i + MAXCONS + MAXVOWEL + 5).ToString
-                    Next
-                    For i = 0 To 2
-                        .Final(i) = oleDbDataReader1.GetValue(i + MAXCONS + MAXVOWEL + 6 + 6).ToString
-                    Next
-                    .Rep = oleDbDataReader1.GetValue(89).ToString
-                    .Abbr = oleDbDataReader1.GetValue(90).ToString
-                    .Etc = oleDbDataReader1.GetValue(91).ToString
-                    .Dot = oleDbDataReader1.GetValue(92).ToString
+                        .Convention = oleDbDataReader1.GetString(1)
+                        .Phonetic = CBool(oleDbDataReader1.GetValue(2))
+                        For i = 0 To MAXCONS
+                            .Cons(i) = oleDbDataReader1.GetValue(i + 3).ToString
+                        Next
+                        For i = 0 To MAXVOWEL
+                            .Vowel(i) = oleDbDataReader1.GetValue(i + MAXCONS + 4).ToString
+                        Next
+                        For i = 0 To 6
+                            .Tone(i) = oleDbDataReader1.GetValue(i + MAXCONS + MAXVOWEL + 5).ToString
+                        Next
+                        For i = 0 To 2
+                            .Final(i) = oleDbDataReader1.GetValue(i + MAXCONS + MAXVOWEL + 6 + 6).ToString
+                        Next
+                        .Rep = oleDbDataReader1.GetValue(89).ToString
+                        .Abbr = oleDbDataReader1.GetValue(90).ToString
+                        .Etc = oleDbDataReader1.GetValue(91).ToString
+                        .Dot = oleDbDataReader1.GetValue(92).ToString
 
-                End With
-            End If
-        Loop
+                    End With
+                End If
+            Loop
+        Finally
+            oleDbDataReader1.Close()
 
-        oleDbDataReader1.Close()
-
-        oleDbConnection1.Close()
-        oleDbConnection1.Dispose()
+            oleDbConnection1.Close()
+            oleDbConnection1.Dispose()
+        End Try
 
     End Sub
 

@@ -25,36 +25,39 @@ Public Class ThaiDictionary
         Dim dbConnection As OleDbConnection = Initialization.ConnectCyteNexDatabase(True)
         dbConnection.Open()
 
-        Dim sqlCommand As String = "SELECT Lao, Lao1 FROM tlCharacters ORDER BY Code"
-        Dim dbCommand As New OleDbCommand(sqlCommand, dbConnection)
-        Dim dbr As OleDbDataReader = dbCommand.ExecuteReader()
-        Dim i As Integer = 0
-        While dbr.Read()
-            Lao0(i) = dbr.GetString(0)
-            Lao1(i) = dbr.GetString(1)
-            i += 1
-        End While
-        dbr.Close()
+        Try
+            Dim sqlCommand As String = "SELECT Lao, Lao1 FROM tlCharacters ORDER BY Code"
+            Dim dbCommand As New OleDbCommand(sqlCommand, dbConnection)
+            Dim dbr As OleDbDataReader = dbCommand.ExecuteReader()
+            Dim i As Integer = 0
+            While dbr.Read()
+                Lao0(i) = dbr.GetString(0)
+                Lao1(i) = dbr.GetString(1)
+                i += 1
+            End While
+            dbr.Close()
 
-        sqlCommand = "SELECT Thai, Lao FROM tlPatterns ORDER BY ID"
-        dbCommand.CommandText = sqlCommand
-        dbr = dbCommand.ExecuteReader
-        Dim Thai As String
-        Dim Lao As String
-        PatternCount = 0
-        While dbr.Read()
-            If Not dbr.IsDBNull(0) Then
-                Thai = dbr.GetString(0)
-                If dbr.IsDBNull(1) Then Lao = "" Else Lao = dbr.GetString(1)
-                Patterns(CInt(PatternCount)) = New ThaiLaoPattern(Thai, Lao)
-                PatternCount += 1
-            End If
-        End While
-        dbr.Close()
+            sqlCommand = "SELECT Thai, Lao FROM tlPatterns ORDER BY ID"
+            dbCommand.CommandText = sqlCommand
+            dbr = dbCommand.ExecuteReader
+            Dim Thai As String
+            Dim Lao As String
+            PatternCount = 0
+            While dbr.Read()
+                If Not dbr.IsDBNull(0) Then
+                    Thai = dbr.GetString(0)
+                    If dbr.IsDBNull(1) Then Lao = "" Else Lao = dbr.GetString(1)
+                    Patterns(CInt(PatternCount)) = New ThaiLaoPattern(Thai, Lao)
+                    PatternCount += 1
+                End If
+            End While
+            dbr.Close()
 
-        Count = 0
-        dbConnection.Close()
-        dbConnection.Dispose()
+            Count = 0
+        Finally
+            dbConnection.Close()
+            dbConnection.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -98,7 +101,7 @@ Public Class ThaiDictionary
                 Thai = dbReader.GetString(0)
                 Lao = dbReader.GetString(1)
                 Dflt = dbReader.GetBoolean(2)
-                ThaiDictionary.Count = 1
+                ThaiDictionary.Count = 0
                 Update = Not Dflt
             Catch ' obviously data is invalid
                 dbReader.Close()
@@ -126,7 +129,8 @@ Public Class ThaiDictionary
                             ' A "*" marks a Thai word where none of its rows has dflt set. For
                             ' example, rows (X,"a",False) and (X,"b",False) give "a,b*".
                             If Update Then Lao &= "*"
-                            Dict.Add(Thai, Lao)
+                            ' A key the comparer takes as one already stored keeps the first group.
+                            If Dict.ContainsKey(Thai) Then ThaiDictionary.Count -= 1 Else Dict.Add(Thai, Lao)
                             Thai = KeyX
                             Lao = AttA
                             Update = Not Dflt
@@ -143,7 +147,7 @@ Public Class ThaiDictionary
         If Thai.Length > 0 And Lao.Length > 0 Then
             ThaiDictionary.Count += 1
             If Update Then Lao &= "*"
-            Dict.Add(Thai, Lao)
+            If Dict.ContainsKey(Thai) Then ThaiDictionary.Count -= 1 Else Dict.Add(Thai, Lao)
         End If
 
         If dbConnection Is Nothing Then dbCommand.Connection.Dispose()
@@ -188,8 +192,8 @@ Public Class Syllable
 
         i = 1
         ' Vowel is the 1-based index of the first pattern whose match is as long as the whole
-        ' syllable. If none matches, Vowel stays 0, and the empty groups of the failed match make
-        ' the other fields 0.
+        ' syllable. If none matches in full, Vowel stays 0, and the empty match's groups make the
+        ' other fields 0.
         For Each myRegex In Initialization.SortPatterns
             m = myRegex.Match(s)
             If (m.Success And (m.Value.Length = n)) Then
@@ -198,6 +202,7 @@ Public Class Syllable
             End If
             i += 1
         Next
+        If Vowel = 0 Then m = System.Text.RegularExpressions.Match.Empty
 
         Initial = InitialOrdinal(m.Groups.Item("Initial").Value)
         Tone = ToneOrdinal(m.Groups.Item("Tone").Value)

@@ -137,6 +137,7 @@ Friend Class ThaiWordList
                 ' do nothing for empty cells
             End Try
         End While
+        listReader.Close()
         Source.Dispose()
     End Sub
 
@@ -266,8 +267,8 @@ Friend Class ThaiWordList
 
             If e.ColumnIndex = 1 Then
                 ' validate to avoid blank entires or duplicates
-                For i = 0 To e.RowIndex - 1
-                    If e.FormattedValue = "" Or e.FormattedValue = LaoWords.Rows(i).Cells(1).FormattedValue Then
+                For i = 0 To LaoWords.Rows.Count - 1
+                    If e.FormattedValue = "" Or (i <> e.RowIndex And e.FormattedValue = LaoWords.Rows(i).Cells(1).FormattedValue) Then
                         ' Lao entry must be unique and non-empty
                         lbWarning.Text = "Lao entries for each Thai word must be unique and non-blank."
                         lbWarning.Visible = True
@@ -369,7 +370,7 @@ Friend Class ThaiWordList
 
         Try
             ' EndEdit pushes the grid edit into tlTable before Update writes it. A failed Update
-            ' is ignored, so the row stays changed in tlTable and is sent again by the next
+            ' is reported, and the row stays changed in tlTable and is sent again by the next
             ' Update.
             ' An edit already committed to the cell leaves the row clean but its change pending
             ' in tlTable, so the edit is ended first and any change is saved.
@@ -379,8 +380,11 @@ Friend Class ThaiWordList
                 ' validate it before updating
                 Try
                     tlAdapter.Update(tlTable)
-                Catch
-                    ' do nothing; just ignore it
+                Catch ex As Exception
+                    ' A new row that is still blank (the grid's placeholder) waits for its Lao word.
+                    If tlTable.Select("Lao IS NOT NULL", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent).Length > 0 Then
+                        MsgBox("Error updating Thai-Lao word list after editing entry" & vbCrLf & ex.Message)
+                    End If
                 End Try
             End If
             ' all done, really have left row
@@ -583,6 +587,7 @@ Friend Class ThaiWordList
         ' updated with any changes in the tlWordList table.
         ThaiDictionary.ReloadThaiLao(dbConnection)
         SetLaoKeyState(SavedState, 3)
+        dbConnection.Close()
     End Sub
 
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
@@ -703,6 +708,8 @@ Friend Class ThaiWordList
         If dTable.Rows.Count > 0 Then
             ' just reset the Lao list for the current Thai word
             cbThai.Text = currentThai
+            ' Cleared so that ListLao lists the word again, not keep its deleted rows.
+            currentThai = ""
             ListLao(4)
         Else
             ' reset everything
@@ -769,7 +776,7 @@ Friend Class ThaiWordList
                 sLao = Trim(arr(1))
                 ' 3712 to 3839 is the Lao block (U+0E80 to U+0EFF). Again only the first character
                 ' is checked, so any text after it passes.
-                If sLao.Length = 0 OrElse AscW(sLao) < 3712 Or AscW(sLao) > 3839 Then
+                If sLao.Length = 0 OrElse AscW(sLao) < 3712 OrElse AscW(sLao) > 3839 Then
                     ' must be a nonblank entry with Lao characters
                     Continue While
                 End If
@@ -818,6 +825,7 @@ Friend Class ThaiWordList
                 End Try
             End If
         End While
+        stReader.Close()
 
         ' Rebuilds the category drop-down so categories from the file appear.
         UpdateCategoryList()
@@ -830,6 +838,8 @@ Friend Class ThaiWordList
         dTable.Clear()
         dAdapter.Fill(dTable)
         cbThai.Text = currentThai
+        ' Cleared so that ListLao lists the word again, with its imported entries.
+        currentThai = ""
         ListLao(5)
     End Sub
 

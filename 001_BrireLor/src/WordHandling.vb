@@ -147,32 +147,34 @@ Public Class LaoDictionary
         Dim w As LaoString
         Dim LE As LaoWordEntry
 
-        Do While dbReader.Read
-            ' GetString throws on a null value, so tword, splitword and the key column must be
-            ' filled in every selected row.
-            sWord = dbReader.GetString(0)
-            sSplit = dbReader.GetString(1)
-            sKey = dbReader.GetString(2)
-            ' A null or non-Boolean custom value is read as a built-in word, not a user word.
-            Try
-                CustomFlag = dbReader.GetBoolean(3)
-            Catch ex As Exception
-                CustomFlag = False
-            End Try
-            w = New LaoString(sWord)
-            LE = New LaoWordEntry(sSplit, sKey, CustomFlag)
-            ' Add throws if two rows share the same tword. The load then stops with Dict only
-            ' partly filled.
-            Dict.Add(w, LE)
-            If sWord.Length > qMax Then qMax = sWord.Length
-        Loop
+        Try
+            Do While dbReader.Read
+                ' GetString throws on a null value, so tword, splitword and the key column must be
+                ' filled in every selected row.
+                sWord = dbReader.GetString(0)
+                sSplit = dbReader.GetString(1)
+                sKey = dbReader.GetString(2)
+                ' A null or non-Boolean custom value is read as a built-in word, not a user word.
+                Try
+                    CustomFlag = dbReader.GetBoolean(3)
+                Catch ex As Exception
+                    CustomFlag = False
+                End Try
+                w = New LaoString(sWord)
+                LE = New LaoWordEntry(sSplit, sKey, CustomFlag)
+                ' Add throws if two rows share the same tword. The load then stops with Dict only
+                ' partly filled.
+                Dict.Add(w, LE)
+                If sWord.Length > qMax Then qMax = sWord.Length
+            Loop
+        Finally
+            'Tidy up
 
-        'Tidy up
+            dbReader.Close()
+            dbConnection.Close()
 
-        dbReader.Close()
-        dbConnection.Close()
-
-        dbConnection.Dispose()
+            dbConnection.Dispose()
+        End Try
 
     End Sub
 
@@ -538,6 +540,8 @@ Public Class LaoDictionary
             ' change it.
             Answer = (dbCommand.ExecuteNonQuery > 0)
         Catch ex As Exception
+            ' The word is not stored, so it leaves Dict too and may be added again.
+            Dict.Remove(w)
             If Direct Then MsgBox("That word is already included in the database!", MsgBoxStyle.Exclamation, "CyteNex for Windows Version 8")
             Return False
         End Try
@@ -552,7 +556,8 @@ Public Class LaoDictionary
 
         For i As Integer = 0 To saList.Length - 1
             wAlt = New LaoString()
-            LE = New LaoWordEntry()
+            ' Alternates are stored as user words, so they are flagged Custom like the word.
+            LE = New LaoWordEntry("", "", True)
             wAlt.Word = saList(i)
             LE.Split = LaoStrings.BreakAtSyllables(saList(i))
             ' Alternates share the main word's key, so they sort in the same place.

@@ -67,7 +67,7 @@ Public Class WordProperties
         boldsp = CStr(xbOld.Checked)
         balt = CStr(xbAlternate.Checked)
         sortas = Trim(tbSort.Text)
-        zsplitWord = splitWord.Replace("-", ChrW(&HAD))
+        zsplitWord = splitWord.Replace("-", ChrW(&H200B))
         sortas = sortas.Replace("-", ChrW(&HAD))
         skey = LaoSortKey(sortas, 1)
         skey2 = LaoSortKey(sortas, 2)

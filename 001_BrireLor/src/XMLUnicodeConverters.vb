@@ -142,15 +142,15 @@ Module XMLUnicodeConverters
             defaultFonts = NL.Item(0).CreateNavigator
             If defaultFonts.MoveToChild("defaultFonts", NSWordML) Then
                 If defaultFonts.MoveToAttribute("ascii", NSWordML) Then
-                    If LaoFontType(defaultFonts.Value) > 0 Then defaultFonts.SetValue(s)
+                    If LaoFontType(defaultFonts.Value, s) > 0 Then defaultFonts.SetValue(s)
                     defaultFonts.MoveToParent()
                 End If
                 If defaultFonts.MoveToAttribute("h-ansi", NSWordML) Then
-                    If LaoFontType(defaultFonts.Value) > 0 Then defaultFonts.SetValue(s)
+                    If LaoFontType(defaultFonts.Value, s) > 0 Then defaultFonts.SetValue(s)
                     defaultFonts.MoveToParent()
                 End If
                 If defaultFonts.MoveToAttribute("cs", NSWordML) Then
-                    If LaoFontType(defaultFonts.Value) > 0 Then defaultFonts.SetValue(s)
+                    If LaoFontType(defaultFonts.Value, s) > 0 Then defaultFonts.SetValue(s)
                     defaultFonts.MoveToParent()
                 Else
                     ' Add a complex-script font when none exists, so that slot also gets the new

@@ -11,6 +11,10 @@ Friend Class DialogAnswer
     Private ReadOnly Answers As Queue(Of String)
     Private ReadOnly FileName As String
     Public ReadOnly Captions As New List(Of String)
+    ''' <summary>
+    ''' Sets a dialog's fields before its button is clicked.
+    ''' </summary>
+    Public Prepare As Action(Of Form)
 
     Public Sub New(ByVal fileName As String, ByVal ParamArray answers() As String)
         Me.FileName = fileName
@@ -30,6 +34,7 @@ Friend Class DialogAnswer
                 If box IsNot Nothing Then box.Text = FileName
             End If
             Answers.Dequeue()
+            If Prepare IsNot Nothing Then Prepare(f)
             button.PerformClick()
             Return
         Next

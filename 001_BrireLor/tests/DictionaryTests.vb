@@ -18,8 +18,15 @@ Public Class DictionaryTests
 
     <Fact>
     Public Sub ConvertsThaiByWordListAndPatterns()
-        ThaiDictionary.ReloadThaiLao()
+        ' A second key that the Thai comparer takes as รัก (it differs by a joiner) loses no later word.
+        Setup.ThaiLaoSql("INSERT INTO tlWordList (Thai,Lao,dflt) VALUES (?,?,?)", "รัก" & ChrW(&H200C), "ຮັກ", True)
+        Try
+            ThaiDictionary.ReloadThaiLao()
+        Finally
+            Setup.ThaiLaoSql("DELETE FROM tlWordList WHERE Thai=?", "รัก" & ChrW(&H200C))
+        End Try
         Assert.Equal("ສະບາຍດີ", ThaiStrings.ThaiToLao("สวัสดี"))
+        ThaiDictionary.ReloadThaiLao()
         ' Not in the list: the syllable templates give ກິນ for กิน.
         Assert.Equal("ກິນ", ThaiStrings.ThaiToLao("กิน"))
         ' Two Lao choices: the default one comes first.

@@ -15,6 +15,8 @@ Public Class PipeTests
         Assert.Equal(FontFunctions.ToOldCode("ລາວ" & ZWSP & "ດີ", 1), Setup.Pipe("B"c, 1, FontFunctions.ToOldCode("ລາວດີ", 1)))
         ' Check marks a listed word by its split, unlisted text with two marks.
         Assert.Equal("ສະ" & ZWSP & "ບາຍ" & ZWSP & "ດີ", Setup.Pipe("C"c, 0, "ສະບາຍດີ"))
+        ' Each word after a double mark is broken, also when an earlier one starts it.
+        Assert.Equal("ກາ " & ZWSP & "ກາງ" & ZWSP & "ຄືນ", LaoStrings.InsertAllBreaks(ZWSP & ZWSP & "ກາ " & ZWSP & ZWSP & "ກາງຄືນ"))
     End Sub
 
     <Fact>
@@ -60,6 +62,8 @@ Public Class PipeTests
     <Fact>
     Public Sub SortRomanizeAndThai()
         Assert.Equal("x23.00.24.03.0.00", Setup.Pipe("S"c, 1, "ລາວ"))
+        ' Other text sorts by its first character's code, "e" (101) after "a" (97).
+        Assert.True(String.CompareOrdinal(Setup.Pipe("S"c, 1, "a"), Setup.Pipe("S"c, 1, "e")) < 0)
         Assert.Equal("sa baay dii laaw", Setup.Pipe("R"c, 0, "ສະບາຍດີລາວ"))
         Assert.Equal("ສະບາຍດີ" & ZWSP & "ປະເທດ", Setup.Pipe("L"c, 0, "สวัสดีประเทศ"))
         ' Interactively, the alternatives are offered with the Thai word.
@@ -129,22 +133,24 @@ Public Class PipeTests
     End Sub
 
     <Fact>
-    Public Sub DropsTheTrailingNulAndStopsAtTheBuffer()
+    Public Sub DropsTheTrailingNulAndReadsALongRequestWhole()
         Assert.Equal("laaw", Setup.Pipe("R"c, 0, "ລາວ" & ChrW(0)))
-        ' 30000 bytes are read: the command word and 14999 characters.
-        Assert.Equal(14999, Setup.Pipe("J"c, 0, New String("ກ"c, 20000)).Length)
+        ' Up to 60000 bytes are read, so 16000 characters (32002 bytes) come back whole.
+        Assert.Equal(16000, Setup.Pipe("J"c, 0, New String("ກ"c, 16000)).Length)
     End Sub
 
     <Fact>
     Public Sub ConvertsAWordXmlFile()
         Dim file As String = IO.Path.GetTempFileName()
         Dim old As String = FontFunctions.ToOldCode("ສະບາຍດີ", 1)
-        IO.File.WriteAllText(file, "<?xml version=""1.0""?><w:wordDocument xmlns:w=""http://schemas.microsoft.com/office/word/2003/wordml""><w:body><w:p><w:r><w:rPr><w:rFonts w:ascii=""Saysettha Lao"" w:h-ansi=""Saysettha Lao""/></w:rPr><w:t>" & old & "</w:t></w:r><w:r><w:t>plain</w:t></w:r></w:p></w:body></w:wordDocument>")
+        IO.File.WriteAllText(file, "<?xml version=""1.0""?><w:wordDocument xmlns:w=""http://schemas.microsoft.com/office/word/2003/wordml""><w:fonts><w:defaultFonts w:ascii=""Saysettha Lao"" w:h-ansi=""Saysettha Lao""/></w:fonts><w:body><w:p><w:r><w:rPr><w:rFonts w:ascii=""Saysettha Lao"" w:h-ansi=""Saysettha Lao""/></w:rPr><w:t>" & old & "</w:t></w:r><w:r><w:rPr><w:rFonts w:ascii=""Arial""/></w:rPr><w:t>plain</w:t></w:r></w:p></w:body></w:wordDocument>")
         Assert.Equal("OK", Setup.Pipe("V"c, 1, file))
         Dim xml As String = IO.File.ReadAllText(file)
         Assert.Contains("<w:t>ສະບາຍດີ</w:t>", xml)
         Assert.Contains("w:ascii=""Saysettha OT""", xml)
         Assert.Contains("<w:t>plain</w:t>", xml)
+        ' The legacy default font is replaced by its Unicode font, not by the last run's font.
+        Assert.Contains("<w:defaultFonts w:ascii=""Saysettha OT"" w:h-ansi=""Saysettha OT""", xml)
         IO.File.Delete(file)
     End Sub
 

@@ -53,6 +53,20 @@ Public Class Setup
         Return Send(data.ToArray)
     End Function
 
+    ''' <summary>
+    ''' Runs SQL with ? values on the Thai-Lao database, through the program's OleDb classes.
+    ''' </summary>
+    Friend Shared Sub ThaiLaoSql(ByVal sql As String, ByVal ParamArray values() As Object)
+        Using connect = Initialization.ConnectCyteNexDatabase(True)
+            connect.Open()
+            Dim command As Object = Activator.CreateInstance(connect.GetType().Assembly.GetType("System.Data.OleDb.OleDbCommand"), sql, connect)
+            For Each value As Object In values
+                command.Parameters.AddWithValue("?", value)
+            Next
+            command.ExecuteNonQuery()
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Pipe("Q"c, 0, "")
     End Sub

@@ -88,7 +88,7 @@ Public Class WordListTests
                 DialogAnswer.CallPrivate(properties, "btnSave_Click", Nothing, EventArgs.Empty)
             End Using
             Assert.True(CBool(row("oldsp")))
-            Assert.Equal("ກາງ" & ChrW(&HAD) & "ຄືນ", row("splitword"))
+            Assert.Equal("ກາງ" & ChrW(&H200B) & "ຄືນ", row("splitword"))
         Finally
             Using connect = Initialization.ConnectCyteNexDatabase(False)
                 connect.Open()
@@ -124,6 +124,83 @@ Public Class WordListTests
             Setup.Server.DeleteWord("ປະເທດໄທ")
             form.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThaiLaoGridReportsARowTheDatabaseRefuses()
+        Dim form As New ThaiWordList
+        form.Show()
+        Try
+            form.SetThai("ไทย")
+            Dim grid As DataGridView = DialogAnswer.Field(Of DataGridView)(form, "_LaoWords")
+            ' Another user stores the same entry before this row is left.
+            DialogAnswer.CallPrivate(form, "btnAdd_Click", Nothing, EventArgs.Empty)
+            grid.CurrentCell.Value = "ປະເທດໄທ"
+            Setup.ThaiLaoSql("INSERT INTO tlWordList (Thai,Lao,dflt) VALUES (?,?,?)", "ไทย", "ປະເທດໄທ", False)
+            Using answer As New DialogAnswer(Nothing, "OK")
+                grid.CurrentCell = grid.Rows(0).Cells(1)
+                Assert.Equal(1, answer.Captions.Count)
+            End Using
+            DialogAnswer.Field(Of DataTable)(form, "tlTable").RejectChanges()
+        Finally
+            Setup.ThaiLaoSql("DELETE FROM tlWordList WHERE Lao=?", "ປະເທດໄທ")
+            Setup.Server.DeleteWord("ປະເທດໄທ")
+            form.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThaiLaoImportSkipsALineWithoutLao()
+        Dim file As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(file, {"แมว" & vbTab & vbTab & "cat", "ไทย" & vbTab & "ປະເທດໄທ" & vbTab & "Thailand" & vbTab & "Spare"})
+        Dim form As New ThaiWordList
+        form.Show()
+        Try
+            Using answer As New DialogAnswer(file, "Open", "OK")
+                DialogAnswer.CallPrivate(form, "btnImport_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(2, answer.Captions.Count)
+            End Using
+            Assert.Contains("ປະເທດໄທ", ThaiDictionary.Dict("ไทย"))
+            Assert.False(ThaiDictionary.Dict.ContainsKey("แมว"))
+        Finally
+            form.Close()
+            IO.File.Delete(file)
+            SpareEntriesRemoved()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThaiLaoExportWithClearListsTheShownWordAgain()
+        ' The first Thai word gets an entry of its own category, which the export removes.
+        Setup.ThaiLaoSql("INSERT INTO tlWordList (Thai,Lao,Source,dflt) VALUES (?,?,?,?)", "ขอบคุณ", "ຂອບໃຈຫຼາຍ", "Spare", False)
+        Dim file As String = IO.Path.GetTempFileName()
+        IO.File.Delete(file)
+        Dim form As New ThaiWordList
+        form.Show()
+        Try
+            Dim table As DataTable = DialogAnswer.Field(Of DataTable)(form, "tlTable")
+            Assert.Equal(2, table.Rows.Count)
+            Using answer As New DialogAnswer(file, "OK", "Save", "Yes", "OK")
+                answer.Prepare = Sub(f)
+                                     If TypeOf f Is ExportThai Then
+                                         CType(f, ExportThai).cbLists.SelectedItem = "Spare"
+                                         CType(f, ExportThai).xbClear.Checked = True
+                                     End If
+                                 End Sub
+                DialogAnswer.CallPrivate(form, "btnExport_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(4, answer.Captions.Count)
+            End Using
+            Assert.Equal(1, table.Rows.Count)
+        Finally
+            form.Close()
+            IO.File.Delete(file)
+            SpareEntriesRemoved()
+        End Try
+    End Sub
+
+    Private Shared Sub SpareEntriesRemoved()
+        Setup.ThaiLaoSql("DELETE FROM tlWordList WHERE Source=?", "Spare")
+        ThaiDictionary.ReloadThaiLao()
     End Sub
 
 End Class
