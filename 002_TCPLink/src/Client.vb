@@ -7,9 +7,17 @@ Public Class Client
 
     Private byteData(BUFSIZE) As Byte
     Private mySocket As Socket
+    ' Keeps the bytes of a character that a block splits until the next block completes it.
+    Private utf8 As System.Text.Decoder = System.Text.Encoding.UTF8.GetDecoder()
+
+    ' This connection's request in progress: its command, option, length and the text so far.
+    Friend Waiting As Boolean = True
+    Friend Cmd, Arg As Byte
+    Friend NChars As Integer
+    Friend InputString As String
 
     Friend Event Disconnected()
-    Friend Event DataReceived(ByVal Data As String)
+    Friend Event DataReceived(ByVal sender As Client, ByVal Data As String)
 
     Friend Sub New(ByVal s As Socket)
 
@@ -38,12 +46,15 @@ Public Class Client
                 iRx += block
             End While
 
-            Dim msg As String = System.Text.Encoding.UTF8.GetString(byteData, 0, iRx)
-            RaiseEvent DataReceived(msg)
+            Dim chars(iRx) As Char
+            Dim msg As String = New String(chars, 0, utf8.GetChars(byteData, 0, iRx, chars, 0))
+            RaiseEvent DataReceived(Me, msg)
             mySocket.BeginReceive(byteData, 0, TBLOCK, SocketFlags.None, AddressOf DoReceive, Nothing)
 
         Catch ex As Exception
             RaiseEvent Disconnected()
+            ' The peer learns that its request failed (e.g. the main program is closed).
+            mySocket.Close()
 
         End Try
 

@@ -183,13 +183,14 @@ Module InstallScript
         myProcessStartInfo.WindowStyle = ProcessWindowStyle.Minimized
         Try
             myProcess.Start()
-            System.Threading.Thread.Sleep(1000)
+            myProcess.WaitForExit()
             If myProcess.ExitCode Then
                 success = False
             End If
         Catch
             success = False
         End Try
+        myProcess.Dispose()
         Return success
     End Function
 

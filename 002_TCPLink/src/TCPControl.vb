@@ -16,6 +16,7 @@ Public Module TCPControl
     Dim InputString, OutputString As String
     Dim Waiting As Boolean
     Dim nChars As Integer
+    Dim PipeLock As New Object
 
     Public Sub StartTCPListener(ByVal port As Integer)
         'Start a thread to listen on the TCP socket
@@ -41,9 +42,11 @@ Public Module TCPControl
         'with zeroes) and the string to send, then eventually reading the response from the server. You should
         'not send any string longer that 100,000 characters
         'For multiple requests, you can send multiple commands over the same connection.
+        Dim started As Boolean = False
         Try
             tcpListener = New TcpListener(System.Net.IPAddress.Loopback, tcpPort)
             tcpListener.Start()
+            started = True
             'In the application, you can now use a TCP client to connect to this server
             Waiting = True
             Do
@@ -52,7 +55,9 @@ Public Module TCPControl
                 AddHandler x.Disconnected, AddressOf OnDisconnected 'ignore
                 AddHandler x.DataReceived, AddressOf OnDataReceived 'run each line
             Loop
-        Catch
+        Catch ex As Exception
+            ' Stopping the listener ends AcceptSocket here too; only a failed start is reported.
+            If Not started Then MsgBox("Unable to listen on TCP port " & tcpPort & ":" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "CyteNex 8 TCP Link for InDesign")
         End Try
     End Sub
 
@@ -60,46 +65,54 @@ Public Module TCPControl
         'Stuff when disconnected (ignore for now)
     End Sub
 
-    Private Sub OnDataReceived(ByVal Data As String)
+    Private Sub OnDataReceived(ByVal x As Client, ByVal Data As String)
         'Line of data sent to the client from the remote program
         'Assume first byte is the command to send
-        If Waiting Then
-            cmd = CByte(AscW(Data.Chars(0)))
-            arg = Val(Mid(Data, 2, 3)) 'Command option as 3 digits
-            nChars = Val(Mid(Data, 5, 6)) 'Number of characters in the rest of the string as 6 digits, eg "000042"
-            InputString = Mid(Data, 11)
-            Waiting = False
-        Else
-            InputString += Data
-        End If
-        If InputString.Length >= nChars Then
-            'Got all of the data
-            OutputString = ProcessData(InputString)
-            'Send back the result
-            nChars = OutputString.Length
-            OutputString = nChars.ToString("000000") + OutputString
-            While Len(OutputString) > 100
-                x.Send(Left(OutputString, 100))
-                OutputString = Mid(OutputString, 101)
-            End While
-            x.Send(OutputString)
-            'Wait for next command
-            Waiting = True
-        End If
+        ' Each connection keeps its own request and gets its own reply; one request at a time
+        ' goes to the pipe.
+        SyncLock PipeLock
+            If x.Waiting Then
+                x.Cmd = CByte(AscW(Data.Chars(0)))
+                x.Arg = Val(Mid(Data, 2, 3)) 'Command option as 3 digits
+                x.NChars = Val(Mid(Data, 5, 6)) 'Number of characters in the rest of the string as 6 digits, eg "000042"
+                x.InputString = Mid(Data, 11)
+                x.Waiting = False
+            Else
+                x.InputString += Data
+            End If
+            If x.InputString.Length >= x.NChars Then
+                'Got all of the data
+                cmd = x.Cmd
+                arg = x.Arg
+                OutputString = ProcessData(x.InputString)
+                'Send back the result
+                nChars = OutputString.Length
+                OutputString = nChars.ToString("000000") + OutputString
+                While Len(OutputString) > 100
+                    x.Send(Left(OutputString, 100))
+                    OutputString = Mid(OutputString, 101)
+                End While
+                x.Send(OutputString)
+                'Wait for next command
+                x.Waiting = True
+            End If
+        End SyncLock
     End Sub
 
     Public Function ProcessData(ByVal data As String) As String
         If Len(data) = 0 Then Return ""
-        Dim pipeClient As New NamedPipeClientStream("BrireLor") 'inter-process communication
-        Dim strResult As String
-        pipeClient.Connect()
-        Dim ss As New StreamString(pipeClient)
+        Using pipeClient As New NamedPipeClientStream("BrireLor") 'inter-process communication
+            Dim strResult As String
+            ' A closed main program is given up after 15 seconds, as in Licensed.
+            pipeClient.Connect(15000)
+            Dim ss As New StreamString(pipeClient)
 
-        'Send a request from client to server
-        ss.WriteString(cmd, arg, data)
-        strResult = ss.ReadString()
-        pipeClient.Close()
-        Return strResult
+            'Send a request from client to server
+            ss.WriteString(cmd, arg, data)
+            strResult = ss.ReadString()
+            pipeClient.Close()
+            Return strResult
+        End Using
     End Function
 
     Friend Function Licensed() As Boolean
@@ -130,7 +143,7 @@ Public Module TCPControl
         Dim connections() As System.Net.IPEndPoint = properties.GetActiveTcpListeners()
         Dim n, m As Integer
         m = UBound(connections)
-        If m = 0 Then Return port
+        If m < 0 Then Return port 'No listeners at all
         ReDim portArray(m)
         For n = 0 To UBound(connections)
             portArray(n) = connections(n).Port
@@ -194,7 +207,13 @@ Public Module TCPControl
             len = len + ioStream.ReadByte * 256
             Dim inBuffer As Array
             inBuffer = Array.CreateInstance(GetType(Byte), len)
-            ioStream.Read(inBuffer, 0, len)
+            ' A long reply can take several reads.
+            Dim got As Integer = 0
+            Dim n As Integer = 1
+            While got < len And n > 0
+                n = ioStream.Read(inBuffer, got, len - got)
+                got += n
+            End While
             Return streamEncoding.GetString(inBuffer)
         End Function
 

@@ -10,7 +10,8 @@ Public Class TCPLink
             InstallInDesignScript(False)
             Dim definitivePort As Integer = FindDefaultTCPPort()
             Dim startPort As Integer = FindAvailableServerPort(definitivePort)
-            SaveDefaultTCPPort(startPort)
+            ' No free port (0) is not saved, so the next start searches again.
+            If startPort > 0 Then SaveDefaultTCPPort(startPort)
             ' Only a positive port starts the listener; otherwise the form closes.
             If startPort > 0 Then
                 StartTCPListener(startPort)
