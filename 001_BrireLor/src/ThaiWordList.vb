@@ -484,6 +484,9 @@ Friend Class ThaiWordList
 
         ' disable the ability of the DataGridView to add a new record here
         LaoWords.AllowUserToAddRows = False ' just to be sure
+        ' A row the database refused is not saved: the adapter then raises the error, which
+        ' RowLeave reports.
+        If args.Errors IsNot Nothing Then Return
 
         ' reload the Thai-Lao word list in the spell checker, since that list may have changed
         ThaiDictionary.ReloadThaiLao(dbConnection)

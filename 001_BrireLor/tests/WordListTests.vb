@@ -141,6 +141,8 @@ Public Class WordListTests
                 grid.CurrentCell = grid.Rows(0).Cells(1)
                 Assert.Equal(1, answer.Captions.Count)
             End Using
+            ' Nor is the refused row taken as saved: its Lao word is not added to the user list.
+            Assert.False(LaoDictionary.UserWord("ປະເທດໄທ"))
             DialogAnswer.Field(Of DataTable)(form, "tlTable").RejectChanges()
         Finally
             Setup.ThaiLaoSql("DELETE FROM tlWordList WHERE Lao=?", "ປະເທດໄທ")

@@ -230,7 +230,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Private Sub InnerRowUpdated(ByVal sender As Object, ByVal e As RowUpdatedEventArgs)
-            RaiseEvent RowUpdated(Me, New OleDbRowUpdatedEventArgs(e.Row, e.Command, e.StatementType, e.TableMapping))
+            RaiseEvent RowUpdated(Me, New OleDbRowUpdatedEventArgs(e.Row, e.Command, e.StatementType, e.TableMapping) With {.Errors = e.Errors})
         End Sub
 
         Public Function Fill(ByVal dataSet As DataSet) As Integer
