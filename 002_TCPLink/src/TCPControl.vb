@@ -13,8 +13,7 @@ Public Module TCPControl
     Dim x As Client
     Dim tcpPort As Integer
     Dim cmd, arg As Byte
-    Dim InputString, OutputString As String
-    Dim Waiting As Boolean
+    Dim OutputString As String
     Dim nChars As Integer
     Dim PipeLock As New Object
 
@@ -48,7 +47,6 @@ Public Module TCPControl
             tcpListener.Start()
             started = True
             'In the application, you can now use a TCP client to connect to this server
-            Waiting = True
             Do
                 'This thread will block until there's an incoming connection waiting - We are now listening!
                 x = New Client(tcpListener.AcceptSocket)
