@@ -4,7 +4,6 @@
 ''' </summary>
 Public Class AdvancedSettingsDialog
 
-    Dim RomanFonts As Object
     Dim OldOptions As Settings
     Dim OldHotKey As Integer
 
@@ -28,9 +27,9 @@ Public Class AdvancedSettingsDialog
             newkey = Keycode(cbHotkey.SelectedIndex)
             ' Exit Sub leaves the dialog open so the user can pick another key; the hyphenation
             ' change is undone, so that a close by the title bar does not save half the settings.
-            If newkey = 19 Then
+            If newkey = VK.PAUSE Then
                 If xbAlt1.Checked Or xbCtrl1.Checked Then
-                    MsgBox("Control+Pause and Alt+Pause cannot be used as a language-switching hotkey. Please select another key combination", MsgBoxStyle.Exclamation, "CyteNex for Windows Version 8")
+                    MsgBox("Control+Pause and Alt+Pause cannot be used as a language-switching hotkey. Please select another key combination", MsgBoxStyle.Exclamation, MYCAPTION)
                     Options.Hyphenation = OldOptions.Hyphenation
                     Exit Sub
                 End If
@@ -38,16 +37,16 @@ Public Class AdvancedSettingsDialog
                 ' Indexes above 11 are the letters and digits in Keylist. This check depends on
                 ' PAUSE and F2-F12 staying at indexes 0-11.
                 If Not (xbAlt1.Checked Or xbCtrl1.Checked) Then
-                    MsgBox("[Control] and/or [Alt] must be used when a printable keyboard character is selected as a hotkey.", MsgBoxStyle.Exclamation, "CyteNex for Windows Version 8")
+                    MsgBox("[Control] and/or [Alt] must be used when a printable keyboard character is selected as a hotkey.", MsgBoxStyle.Exclamation, MYCAPTION)
                     Options.Hyphenation = OldOptions.Hyphenation
                     Exit Sub
                 End If
             End If
             ' Modifiers sit above the 16-bit key code. Ctrl+Shift+F2 is &H71 Or &H20000 Or &H40000
             ' = &H60071.
-            If xbAlt1.Checked Then newkey = newkey Or &H10000
-            If xbCtrl1.Checked Then newkey = newkey Or &H20000
-            If xbShift1.Checked Then newkey = newkey Or &H40000
+            If xbAlt1.Checked Then newkey = newkey Or HK_ALT
+            If xbCtrl1.Checked Then newkey = newkey Or HK_CTRL
+            If xbShift1.Checked Then newkey = newkey Or HK_SHIFT
 
             Options.Hotkey = newkey
             ' SetHotkey runs only when the combined value differs from the one loaded.
@@ -119,9 +118,7 @@ Public Class AdvancedSettingsDialog
         Options.Load()
         ' Cancel puts this snapshot back into Options.
         OldOptions = Options.Clone
-        Dim hotkey As Integer
-        hotkey = Options.Hotkey
-        OldHotKey = hotkey
+        OldHotKey = Options.Hotkey
 
         'hyphenation
         Select Case Options.Hyphenation
@@ -134,9 +131,9 @@ Public Class AdvancedSettingsDialog
         'Lao language switch hotkey
         cbHotkey.Items.AddRange(Keylist)
         ' A nonzero masked value converts to True.
-        xbAlt1.Checked = Options.Hotkey And &H10000
-        xbCtrl1.Checked = Options.Hotkey And &H20000
-        xbShift1.Checked = Options.Hotkey And &H40000
+        xbAlt1.Checked = Options.Hotkey And HK_ALT
+        xbCtrl1.Checked = Options.Hotkey And HK_CTRL
+        xbShift1.Checked = Options.Hotkey And HK_SHIFT
         ' IndexOf returns -1 for a code not in Keycode, which leaves the combo with no selection.
         cbHotkey.SelectedIndex = Array.IndexOf(Keycode, CInt(Options.Hotkey And &HFFFF))
 
@@ -246,7 +243,7 @@ Public Class AdvancedSettingsDialog
             If (.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                 ' The font is stored per romanization style, under the style currently selected.
                 Options.RomanFont(Options.Romanization) = .Font.Name
-                tbRomanFont.Text = .Font.Name.ToString
+                tbRomanFont.Text = .Font.Name
             End If
         End With
 
@@ -278,7 +275,7 @@ Public Class AdvancedSettingsDialog
 
         If xbLogging.Checked Then
             ' The Debugging/Path setting, defaulting to BrireLor.log in the temp folder.
-            LogPath = GetSetting("Debugging", "Path", IO.Path.GetTempPath() & "BrireLor.log", 2)
+            LogPath = GetSetting("Debugging", "Path", IO.Path.GetTempPath() & "BrireLor.log", HKCU)
             EnableDebugging(True, LogPath)
             Logging = True
             btnViewLog.Enabled = False

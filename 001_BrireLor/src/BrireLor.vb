@@ -134,18 +134,18 @@ Public Class BrireLor
         Dim cReq As Byte
         Dim iReq As Short
         Dim iOpt As Byte
-        Dim clClient As Integer
+        Dim keyState As Integer
         Dim iFontCode As Byte
         Dim iOption As Byte
         Dim s As String
-        Dim openMode As Integer = 3 ' Duplex access.
-        Dim pipeMode As Integer = 6 ' Message-type pipe, message read mode.
+        Dim openMode As Integer = PIPE_ACCESS_DUPLEX
+        Dim pipeMode As Integer = PIPE_TYPE_MESSAGE Or PIPE_READMODE_MESSAGE
         Dim result As Integer
         Dim cbRead As Integer
         Dim cbToWrite As Integer
 
         ' Create a connection to process pipe.
-        hPipe = CreateNamedPipe("\\.\pipe\BrireLor", openMode, pipeMode, 10, 10000, 2000, 10000, IntPtr.Zero)
+        hPipe = CreateNamedPipe(MyPipe, openMode, pipeMode, 10, 10000, 2000, 10000, IntPtr.Zero)
 
         'Loop to handle a sequence of Lao mapping operations from the calling
         'process.
@@ -163,7 +163,7 @@ Public Class BrireLor
             iFontCode = cReq And &H1F
             iOption = (cReq And &H60) >> 5
 
-            If (chBuf(0) = &HFFFF) Or (iReq = 81) Then
+            If (chBuf(0) = &HFFFF) Or (iReq = LFC.QUIT) Then
 
                 result = DisconnectNamedPipe(hPipe)
                 bResult = False
@@ -182,10 +182,10 @@ Public Class BrireLor
             ' If incoming text is for classic typewriting or typesetting,
             ' join all Lao characters.
             Select Case iReq
-                Case 66, 67, 74, 82, 83, 85, 87, 90
+                Case LFC.BREAK, LFC.CHECK, LFC.JOIN, LFC.ROMANIZE, LFC.SORT, LFC.UNICODE, LFC.WORDLIST, LFC.OLDCODE
                     s = JoinLao(s, iFontCode)
-                    If iReq = 83 Then iFontCode = 0
-                    If iReq = 90 Then iFontCode = 0
+                    If iReq = LFC.SORT Then iFontCode = 0
+                    If iReq = LFC.OLDCODE Then iFontCode = 0
                     s = ToUnicode(s, iFontCode)
                     s = s.Replace(ChrW(&H1F), ChrW(173))
                     If HasLaoAlternates(s) Then
@@ -193,43 +193,43 @@ Public Class BrireLor
                     End If
             End Select
 
-            clClient = GetLaoKeyState()
+            keyState = GetLaoKeyState()
 
             ' Mappings to be executed within BrireLor:
 
             Dim sResult As String = s 'Default result is to return same string that was passed in.
             Select Case iReq
-                Case 66
+                Case LFC.BREAK
                     sResult = SplitLao(s, iOption)
-                Case 67
+                Case LFC.CHECK
                     sResult = CheckLao(s)
-                Case 85, 90
-                    If (clClient And 4) = 4 Then sResult = SplitLao(sResult, 0)
-                Case 69
+                Case LFC.UNICODE, LFC.OLDCODE
+                    If (keyState And MD_WRAP) = MD_WRAP Then sResult = SplitLao(sResult, 0)
+                Case LFC.ENABLE
                     Dim iState As Integer = GetLaoKeyState()
                     sResult = iState.ToString
                     If cReq = 1 Then
                         SetLaoKeyState(Convert.ToInt32(s), 3)
                     End If
-                Case 68
+                Case LFC.DATAPATH
                     sResult = CommonDataPath()
-                Case 73
+                Case LFC.INSTALLPATH
                     sResult = InstallationPath()
-                Case 83
+                Case LFC.SORT
                     sResult = SortKey(s, cReq)
-                Case 82
+                Case LFC.ROMANIZE
                     sResult = RomanizedLao(s)
-                Case 75
+                Case LFC.OPENTHAILIST
                     OpenThaiWordList(s)
                     sResult = ""
-                Case 76
+                Case LFC.LAOFROMTHAI
                     If cReq = 1 Then
                         sResult = ThaiLao(s, True)
                     Else
                         sResult = ThaiLao(s, False)
                     End If
                     iFontCode = 0
-                Case 87
+                Case LFC.WORDLIST
                     If s = "" Then
                         OpenWordList()
                         sResult = ""
@@ -238,21 +238,21 @@ Public Class BrireLor
                     Else
                         sResult = "False"
                     End If
-                Case 79
+                Case LFC.OPTIONS
                     SettingsDialog.ShowDialogEx(False)
-                Case 88
+                Case LFC.GETOPTION
                     sResult = Options.GetOption(cReq)
-                Case 89
+                Case LFC.SETOPTION
                     sResult = Options.SetOption(s, cReq)
-                Case 72
+                Case LFC.HWND
                     sResult = Me.Handle.ToString
-                Case 86
+                Case LFC.CONVERTALL
                     If cReq = 1 Then
                         sResult = AllToUnicode(s)
                     End If
-                Case 84
+                Case LFC.TEST
                     sResult = "OK"
-                Case 65
+                Case LFC.ABOUT
                     Select Case cReq
                         Case 1
                             sResult = "12345"
@@ -266,9 +266,9 @@ Public Class BrireLor
                             SplashScreen.ShowDialog(True)
                             sResult = "OK"
                     End Select
-                Case 70
+                Case LFC.FONTQUERY
                     sResult = FontFunctions.FontQuery(s)
-                Case 77 ' Set meter value.
+                Case LFC.METER ' Set meter value.
                     If IsNumeric(s) Then
                         Dim iMeter As Integer = Val(s)
                         Select Case iMeter
@@ -318,14 +318,14 @@ Public Class BrireLor
 
             iOpt = 0
             Select Case iReq
-                Case 66, 67, 74
+                Case LFC.BREAK, LFC.CHECK, LFC.JOIN
                     iOpt = iFontCode
-                Case 90
+                Case LFC.OLDCODE
                     ' For relaxed word-wrap, determine the value of the font code
                     ' from the current BrireLor status.
-                    If (clClient And 128) = 128 Then
+                    If (keyState And MD_LAO2000) = MD_LAO2000 Then
                         iOpt = 3
-                    ElseIf (clClient And 32) = 32 Then
+                    ElseIf (keyState And MD_LAO95) = MD_LAO95 Then
                         iOpt = 2 'Issue Lao95 codes.
                     Else
                         iOpt = 1
@@ -362,12 +362,12 @@ Public Class BrireLor
 
     Public Sub WaitForUpdate()
 
-        Dim cuaConnection As Boolean = True
+        Dim bContinue As Boolean = True
         Const UpdateLKTaskBarEvent As String = "UpdateLaoKeyTaskBarIcon"
         Dim hEvent As IntPtr = CreateEvent(IntPtr.Zero, False, False, UpdateLKTaskBarEvent)
         If hEvent = IntPtr.Zero Then Exit Sub ' The event was not created.
 
-        Do While cuaConnection
+        Do While bContinue
 
             ' Wait only 1 minute.
             WaitForSingleObject(hEvent, 60000)
@@ -377,7 +377,7 @@ Public Class BrireLor
 
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub BrireLor_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Send the termination marker to the request pipe.
 
@@ -390,7 +390,7 @@ Public Class BrireLor
         Dim cbWritten As Integer
         sndBuf(0) = CType(-1, Short)
 
-        CallNamedPipe("\\.\pipe\BrireLor", sndBuf, 4, rcvBuf, 4, cbWritten, 10000)
+        CallNamedPipe(MyPipe, sndBuf, 4, rcvBuf, 4, cbWritten, 10000)
 
     End Sub
 
@@ -661,7 +661,7 @@ Public Class BrireLor
 
         ThaiStrings.InteractiveTranslation = Interactive
 
-        If Options.ThaiLaoSelection = 4 Then s = s.Replace(ChrW(&H200B), "")
+        If Options.ThaiLaoSelection = ThaiLaoSelections.None Then s = s.Replace(ChrW(&H200B), "")
         ' Remove zero-width spaces from Thai segments, in case user is mapping from Unicode Thai.
 
         Dim i As Integer
@@ -796,10 +796,10 @@ Public Class BrireLor
         ' Determine the Lao code page:
         Dim sCodePage As String = "LSWin codes"
         ' Default value: LSWin98, LSWinCE, etc.
-        If (keyState And 32) <> 0 Then sCodePage = "Lao95 codes"
-        If (keyState And 128) <> 0 Then sCodePage = "Lao2000 codes"
+        If (keyState And MD_LAO95) <> 0 Then sCodePage = "Lao95 codes"
+        If (keyState And MD_LAO2000) <> 0 Then sCodePage = "Lao2000 codes"
 
-        If (keyState And 1) <> 0 Then
+        If (keyState And MD_MAPPED) <> 0 Then
 
             MappingOn = True
 
@@ -843,7 +843,7 @@ Public Class BrireLor
 
         End If
 
-        If (keyState And 4) <> 0 Then
+        If (keyState And MD_WRAP) <> 0 Then
             WrapOnOffMenuItem.CheckState = CheckState.Checked
         Else
             WrapOnOffMenuItem.CheckState = CheckState.Unchecked
@@ -979,9 +979,9 @@ Public Class BrireLor
 
         Dim lState As Integer = 0
         If Options.Phonetic Then
-            lState = 16
+            lState = MD_PHONETIC
         End If
-        SetLaoKeyState(lState, 16)
+        SetLaoKeyState(lState, MD_PHONETIC)
         Options.Save()
         UpdateTaskbarMenu()
 

@@ -28,7 +28,7 @@ Public Class Settings
     Public Wrap As Boolean = True
     Public Constrain As Boolean = True
     Public Phonetic As Boolean = False
-    Public Hotkey As UInteger = 19
+    Public Hotkey As UInteger = VK.PAUSE
     Public WordList As Integer = 3
     Public Hyphenation As Integer = 0
     Public SortMethod As Integer = 1
@@ -46,35 +46,35 @@ Public Class Settings
         ' A stored value that fails to convert leaves that field at its current value, and loading
         ' moves on to the next option.
         On Error Resume Next
-        Unicode = Convert.ToBoolean(GetSetting("KeyboardOptions", "Unicode", "True", 2))
-        Wrap = Convert.ToBoolean(GetSetting("KeyboardOptions", "Wrap", "True", 2))
-        Constrain = Convert.ToBoolean(GetSetting("KeyboardOptions", "Constrain", "True", 2))
-        Phonetic = Convert.ToBoolean(GetSetting("KeyboardOptions", "Phonetic", "False", 2))
-        Hotkey = Convert.ToInt32(GetSetting("KeyboardOptions", "Hotkey", "19", 2))
+        Unicode = Convert.ToBoolean(GetSetting("KeyboardOptions", "Unicode", "True", HKCU))
+        Wrap = Convert.ToBoolean(GetSetting("KeyboardOptions", "Wrap", "True", HKCU))
+        Constrain = Convert.ToBoolean(GetSetting("KeyboardOptions", "Constrain", "True", HKCU))
+        Phonetic = Convert.ToBoolean(GetSetting("KeyboardOptions", "Phonetic", "False", HKCU))
+        Hotkey = Convert.ToInt32(GetSetting("KeyboardOptions", "Hotkey", "19", HKCU))
         ' Text outside 0 to 255 fails ToByte and is skipped. A byte above 7, such as 9, falls back
         ' to 3.
-        WordList = Convert.ToByte(GetSetting("SpellingCorrection", "WordLists", "3", 2))
+        WordList = Convert.ToByte(GetSetting("SpellingCorrection", "WordLists", "3", HKCU))
         If WordList < 0 Or WordList > 7 Then WordList = 3
-        Hyphenation = Convert.ToByte(GetSetting("SpellingCorrection", "Hyphenation", "0", 2))
+        Hyphenation = Convert.ToByte(GetSetting("SpellingCorrection", "Hyphenation", "0", HKCU))
         If Hyphenation < 0 Or Hyphenation > 2 Then Hyphenation = 0
-        Romanization = Convert.ToByte(GetSetting("Romanization", "Convention", "0", 2))
+        Romanization = Convert.ToByte(GetSetting("Romanization", "Convention", "0", HKCU))
         If Romanization < 0 Or Romanization > 3 Then Romanization = 0
-        Dim sFonts() As String = Split(CStr(GetSetting("Romanization", "Font", "Tahoma,Tahoma,Code2000,Tahoma", 2)), ",")
+        Dim sFonts() As String = Split(CStr(GetSetting("Romanization", "Font", "Tahoma,Tahoma,Code2000,Tahoma", HKCU)), ",")
         ' Always fills exactly four slots. Missing entries become Tahoma and extra entries are
         ' ignored.
         For i As Integer = 0 To 3
             If i < sFonts.Length Then RomanFont(i) = sFonts(i) Else RomanFont(i) = "Tahoma"
         Next i
-        UnicodeDefault = CStr(GetSetting("Fonts", "UnicodeDefault", "Saysettha OT", 2))
-        OldCodeDefault = CStr(GetSetting("Fonts", "OldCodeDefault", "Saysettha Lao", 2))
-        SortMethod = Convert.ToByte(GetSetting("Sorting", "Method", "1", 2))
+        UnicodeDefault = CStr(GetSetting("Fonts", "UnicodeDefault", "Saysettha OT", HKCU))
+        OldCodeDefault = CStr(GetSetting("Fonts", "OldCodeDefault", "Saysettha Lao", HKCU))
+        SortMethod = Convert.ToByte(GetSetting("Sorting", "Method", "1", HKCU))
         If SortMethod < 1 Or SortMethod > 2 Then SortMethod = 1
-        ThaiLaoSelection = Convert.ToByte(GetSetting("ThaiLao", "WordSelection", "1", 2))
-        StartAuto = Convert.ToBoolean(GetSetting("Startup", "Auto", "True", 2))
-        HideSplash = Convert.ToBoolean(GetSetting("Startup", "HideSplash", "False", 2))
-        Lao95 = Convert.ToBoolean(GetSetting("KeyboardOptions", "Lao95", "False", 2))
-        UseZWSP = Convert.ToBoolean(GetSetting("KeyboardOptions", "UseZWSP", "False", 2))
-        Lao2000 = Convert.ToBoolean(GetSetting("KeyboardOptions", "Lao2000", "False", 2))
+        ThaiLaoSelection = Convert.ToByte(GetSetting("ThaiLao", "WordSelection", "1", HKCU))
+        StartAuto = Convert.ToBoolean(GetSetting("Startup", "Auto", "True", HKCU))
+        HideSplash = Convert.ToBoolean(GetSetting("Startup", "HideSplash", "False", HKCU))
+        Lao95 = Convert.ToBoolean(GetSetting("KeyboardOptions", "Lao95", "False", HKCU))
+        UseZWSP = Convert.ToBoolean(GetSetting("KeyboardOptions", "UseZWSP", "False", HKCU))
+        Lao2000 = Convert.ToBoolean(GetSetting("KeyboardOptions", "Lao2000", "False", HKCU))
     End Sub
     Public Sub Save()
         ' Values are clamped before writing, so a field out of range is changed in memory too.
@@ -84,24 +84,24 @@ Public Class Settings
         If SortMethod < 1 OrElse SortMethod > 2 Then SortMethod = 1
         If Romanization < 0 OrElse Romanization > 3 Then Romanization = 0
         If ThaiLaoSelection < 1 OrElse ThaiLaoSelection > 4 Then ThaiLaoSelection = 1
-        SaveSetting("KeyboardOptions", "Unicode", Unicode.ToString, 2)
-        SaveSetting("KeyboardOptions", "Wrap", Wrap.ToString, 2)
-        SaveSetting("KeyboardOptions", "Constrain", Constrain.ToString, 2)
-        SaveSetting("KeyboardOptions", "Phonetic", Phonetic.ToString, 2)
-        SaveSetting("KeyboardOptions", "Hotkey", Hotkey.ToString, 2)
-        SaveSetting("SpellingCorrection", "WordLists", WordList.ToString, 2)
-        SaveSetting("SpellingCorrection", "Hyphenation", Hyphenation.ToString, 2)
-        SaveSetting("Sorting", "Method", SortMethod.ToString, 2)
-        SaveSetting("Romanization", "Convention", Romanization.ToString, 2)
-        SaveSetting("Romanization", "Font", Join(RomanFont, ","), 2)
-        SaveSetting("Fonts", "UnicodeDefault", UnicodeDefault, 2)
-        SaveSetting("Fonts", "OldCodeDefault", OldCodeDefault, 2)
-        SaveSetting("Startup", "Auto", StartAuto.ToString, 2)
-        SaveSetting("Startup", "HideSplash", HideSplash.ToString, 2)
-        SaveSetting("ThaiLao", "WordSelection", ThaiLaoSelection.ToString, 2)
-        SaveSetting("KeyboardOptions", "Lao95", Lao95.ToString, 2)
-        SaveSetting("KeyboardOptions", "UseZWSP", UseZWSP.ToString, 2)
-        SaveSetting("KeyboardOptions", "Lao2000", Lao2000.ToString, 2)
+        SaveSetting("KeyboardOptions", "Unicode", Unicode.ToString, HKCU)
+        SaveSetting("KeyboardOptions", "Wrap", Wrap.ToString, HKCU)
+        SaveSetting("KeyboardOptions", "Constrain", Constrain.ToString, HKCU)
+        SaveSetting("KeyboardOptions", "Phonetic", Phonetic.ToString, HKCU)
+        SaveSetting("KeyboardOptions", "Hotkey", Hotkey.ToString, HKCU)
+        SaveSetting("SpellingCorrection", "WordLists", WordList.ToString, HKCU)
+        SaveSetting("SpellingCorrection", "Hyphenation", Hyphenation.ToString, HKCU)
+        SaveSetting("Sorting", "Method", SortMethod.ToString, HKCU)
+        SaveSetting("Romanization", "Convention", Romanization.ToString, HKCU)
+        SaveSetting("Romanization", "Font", Join(RomanFont, ","), HKCU)
+        SaveSetting("Fonts", "UnicodeDefault", UnicodeDefault, HKCU)
+        SaveSetting("Fonts", "OldCodeDefault", OldCodeDefault, HKCU)
+        SaveSetting("Startup", "Auto", StartAuto.ToString, HKCU)
+        SaveSetting("Startup", "HideSplash", HideSplash.ToString, HKCU)
+        SaveSetting("ThaiLao", "WordSelection", ThaiLaoSelection.ToString, HKCU)
+        SaveSetting("KeyboardOptions", "Lao95", Lao95.ToString, HKCU)
+        SaveSetting("KeyboardOptions", "UseZWSP", UseZWSP.ToString, HKCU)
+        SaveSetting("KeyboardOptions", "Lao2000", Lao2000.ToString, HKCU)
     End Sub
     Public Shared Operator =(ByVal s1 As Settings, ByVal s2 As Settings) As Boolean
         ' StartAuto is not compared, so two sets that differ only in it count as equal. Both
@@ -157,8 +157,7 @@ Public Class Settings
     Public Function SetOption(ByVal s As String, ByVal nOpt As Opt) As String
         ' The previous value is returned whether or not the change takes effect.
         Dim sHold As String = GetOption(nOpt)
-        Dim sIgnored As String
-        Dim s2 As New Settings()
+                Dim s2 As New Settings()
         s2.Load()
         Try
             Select Case nOpt
@@ -183,7 +182,7 @@ Public Class Settings
                 Case Opt.UseZWSP : UseZWSP = Convert.ToBoolean(s)
                 Case Opt.Lao2000 : Lao2000 = Convert.ToBoolean(s)
                 ' An unknown option changes nothing and skips saving.
-                Case Else : sIgnored = "Undefined user setting" : Return sIgnored
+                Case Else : Return "Undefined user setting"
             End Select
         Catch
             Return sHold
@@ -199,29 +198,28 @@ Public Class Settings
         ' Bits: 1 mapping, 2 Unicode, 4 Wrap, 8 Constrain, 16 Phonetic, 32 Lao95, 64 UseZWSP, 128
         ' Lao2000. Mapping on with Unicode, Wrap and Constrain gives 15.
         Dim nState As UInteger = 0
-        If MappingOn Then nState = nState Or 1UL
-        If Unicode Then nState = nState Or 2UL
-        If Wrap Then nState = nState Or 4UL
-        If Constrain Then nState = nState Or 8UL
-        If Phonetic Then nState = nState Or 16UL
-        If Lao95 Then nState = nState Or 32UL
-        If UseZWSP Then nState = nState Or 64UL
-        If Lao2000 Then nState = nState Or 128UL
+        If MappingOn Then nState = nState Or MD_MAPPED
+        If Unicode Then nState = nState Or MD_UNICODE
+        If Wrap Then nState = nState Or MD_WRAP
+        If Constrain Then nState = nState Or MD_CONSTRAIN
+        If Phonetic Then nState = nState Or MD_PHONETIC
+        If Lao95 Then nState = nState Or MD_LAO95
+        If UseZWSP Then nState = nState Or MD_USEZWSP
+        If Lao2000 Then nState = nState Or MD_LAO2000
         Return nState
     End Function
     Public Sub Refresh(ByVal bSave As Boolean)
         ' Must build the same bits as State.
         Dim nState As UInteger = 0
-        If MappingOn Then nState = nState Or 1UL
-        If Unicode Then nState = nState Or 2UL
-        If Wrap Then nState = nState Or 4UL
-        If Constrain Then nState = nState Or 8UL
-        If Phonetic Then nState = nState Or 16UL
-        If Lao95 Then nState = nState Or 32UL
-        If UseZWSP Then nState = nState Or 64UL
-        If Lao2000 Then nState = nState Or 128UL
-        ' The mask &HFF covers all eight flag bits.
-        SetLaoKeyState(nState, &HFF)
+        If MappingOn Then nState = nState Or MD_MAPPED
+        If Unicode Then nState = nState Or MD_UNICODE
+        If Wrap Then nState = nState Or MD_WRAP
+        If Constrain Then nState = nState Or MD_CONSTRAIN
+        If Phonetic Then nState = nState Or MD_PHONETIC
+        If Lao95 Then nState = nState Or MD_LAO95
+        If UseZWSP Then nState = nState Or MD_USEZWSP
+        If Lao2000 Then nState = nState Or MD_LAO2000
+        SetLaoKeyState(nState, MD_MASK)
         If bSave Then Save()
     End Sub
     Public Function Clone() As Settings

@@ -29,7 +29,6 @@ Public Class SettingsDialog
 
 #Region "Private Variables"
     Dim EnableFontChanges As Boolean
-    Dim RomanFonts
     Dim OldOptions As New Settings
 #End Region
 
@@ -78,53 +77,53 @@ Public Class SettingsDialog
             ' Each option maps to one bit of the keyboard state: 2 Unicode, 4 wrap, 8 constrain,
             ' 16 phonetic, 32 Lao95, 64 ZWSP, 128 Lao2000. The mask 254 passed to SetLaoKeyState
             ' is the sum of these seven bits, so bit 1 from GetLaoKeyState is left out.
-            KeyboardState = KeyboardState Or 2
+            KeyboardState = KeyboardState Or MD_UNICODE
         Else
-            KeyboardState = KeyboardState And Not 2
+            KeyboardState = KeyboardState And Not MD_UNICODE
         End If
 
         ' Set Wrap bit
         If Options.Wrap Then
-            KeyboardState = KeyboardState Or 4
+            KeyboardState = KeyboardState Or MD_WRAP
         Else
-            KeyboardState = KeyboardState And Not 4
+            KeyboardState = KeyboardState And Not MD_WRAP
         End If
 
         ' Set Constrain bit
         If Options.Constrain Then
-            KeyboardState = KeyboardState Or 8
+            KeyboardState = KeyboardState Or MD_CONSTRAIN
         Else
-            KeyboardState = KeyboardState And Not 8
+            KeyboardState = KeyboardState And Not MD_CONSTRAIN
         End If
 
         ' Set Romanize bit
         If Options.Phonetic Then
-            KeyboardState = KeyboardState Or 16
+            KeyboardState = KeyboardState Or MD_PHONETIC
         Else
-            KeyboardState = KeyboardState And Not 16
+            KeyboardState = KeyboardState And Not MD_PHONETIC
         End If
 
         ' Set 95% script bit
         If Options.Lao95 Then
             ' Lao95, UseZWSP and Lao2000 have no control on this form, so their values are passed
             ' through from Options unchanged.
-            KeyboardState = KeyboardState Or 32
+            KeyboardState = KeyboardState Or MD_LAO95
         Else
-            KeyboardState = KeyboardState And Not 32
+            KeyboardState = KeyboardState And Not MD_LAO95
         End If
 
         ' Set ZWSP bit
         If Options.UseZWSP Then
-            KeyboardState = KeyboardState Or 64
+            KeyboardState = KeyboardState Or MD_USEZWSP
         Else
-            KeyboardState = KeyboardState And Not 64
+            KeyboardState = KeyboardState And Not MD_USEZWSP
         End If
 
         ' Set 2000 bit
         If Options.Lao2000 Then
-            KeyboardState = KeyboardState Or 128
+            KeyboardState = KeyboardState Or MD_LAO2000
         Else
-            KeyboardState = KeyboardState And Not 128
+            KeyboardState = KeyboardState And Not MD_LAO2000
         End If
 
         ' Write new state to keyboard state and update
