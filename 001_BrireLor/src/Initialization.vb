@@ -61,11 +61,8 @@ Function InitializeBrireLor() As Boolean
 Dim x64 As Boolean
 Dim Auto As Boolean = False, currentDomain As AppDomain
 Dim InitOK As Boolean
-Dim UserName As String
 
 ' Check if auto start and logging requested
-
-UserName = Environment.UserName
 
 LogFile = System.IO.Path.GetTempPath & "BrireLor.log"
 LogFile = Initialization.GetSetting("Debugging", "Path", LogFile)
@@ -108,20 +105,18 @@ Next
 
   Catch ex As Exception
 
-    MsgBox("LaoKey8.dll is missing.  Please use Control Panel - Programs and Features to Repair or Re-install CyteNex 8.", MsgBoxStyle.Critical, "CyteNex for Windows Version 8")
+    MsgBox("LaoKey8.dll is missing.  Please use Control Panel - Programs and Features to Repair or Re-install CyteNex 8.", MsgBoxStyle.Critical, MYCAPTION)
     Return False
   End Try
 
   If Not InitOK Then
-    MsgBox("Unable to start CyteNex 8 due to invalid Windows configuration (WMI failure)." & vbCrLf & "Turn the computer off (completely) and restart-Windows and try again, " & vbCrLf & "but if this message continues, get professional assistance or re-install Windows.", MsgBoxStyle.Critical, "CyteNex for Windows Version 8")
+    MsgBox("Unable to start CyteNex 8 due to invalid Windows configuration (WMI failure)." & vbCrLf & "Turn the computer off (completely) and restart-Windows and try again, " & vbCrLf & "but if this message continues, get professional assistance or re-install Windows.", MsgBoxStyle.Critical, MYCAPTION)
     Return False
   End If
 
   ' also check if supplier defined on this machine; often easier to deploy that way
 
   Info = New SupplierInfo()
-
-  Dim ChooseWord As Boolean = False
 
   ' Show the splash screen - this locks until the splash screen has shut down
   SplashScreen = New SplashScreen
@@ -169,7 +164,7 @@ If OfficeAppVersion(MSApplications.ACCESS, x64) > 10 Then
   If Options.Hotkey <> 0 Then
 
     If Not EnableMapping(True) Then
-      MsgBox("Unable to enable keyboard mapping  - application components possibly corrupted. Re-install BrireLor", MsgBoxStyle.Critical, "CyteNex for Windows Version 8")
+      MsgBox("Unable to enable keyboard mapping  - application components possibly corrupted. Re-install BrireLor", MsgBoxStyle.Critical, MYCAPTION)
       Return False
 
     End If
@@ -190,7 +185,7 @@ If OfficeAppVersion(MSApplications.ACCESS, x64) > 10 Then
 
   If Not ReadFonts() Then
 
-    MsgBox("Unable to read BrireLor Reference Database - restore database to application data folder, or re-install BrireLor", MsgBoxStyle.Critical, "CyteNex for Windows Version 8")
+    MsgBox("Unable to read BrireLor Reference Database - restore database to application data folder, or re-install BrireLor", MsgBoxStyle.Critical, MYCAPTION)
     Return False
 
   End If
@@ -203,7 +198,7 @@ If OfficeAppVersion(MSApplications.ACCESS, x64) > 10 Then
 
   ' Declare in UI Layer
 
-  SyllablePattern = New System.Text.RegularExpressions.Regex(CStr(BuildSyllablePattern()))
+  SyllablePattern = New System.Text.RegularExpressions.Regex(BuildSyllablePattern())
 
   ' --- initialize Lao-Roman transliteration tables ---
 
@@ -339,7 +334,7 @@ End Function
 Function OfficeAppVersion(ByVal App As Initialization.MSApplications, ByRef x64 As Boolean) As Integer
 Dim RegPath As String
 Dim RegKey As RegistryKey
-Dim SkipKey As RegistryKey
+Dim ClassKey As RegistryKey
 Dim AppKey As RegistryKey
 Dim AppName, SubKey, AppPath As String
 Dim ex As Exception
@@ -378,10 +373,10 @@ Dim MicrosoftAppKey As RegistryKey
 
     RegKey = Registry.ClassesRoot
 
-    SkipKey = RegKey.OpenSubKey(AppPath)
+    ClassKey = RegKey.OpenSubKey(AppPath)
 
-    If SkipKey IsNot Nothing Then
-        AppKey = SkipKey.OpenSubKey("CurVer")
+    If ClassKey IsNot Nothing Then
+        AppKey = ClassKey.OpenSubKey("CurVer")
 
         If AppKey IsNot Nothing Then
             Try
@@ -395,7 +390,7 @@ Dim MicrosoftAppKey As RegistryKey
                 AppKey.Close()
             End If
 
-        SkipKey.Close()
+        ClassKey.Close()
     End If
 
     RegKey.Close()
@@ -421,7 +416,7 @@ Dim MicrosoftAppKey As RegistryKey
         rVal = machine
       End If
     End If
-    x64 = (rVal = 6)
+    x64 = (rVal = SCS_64BIT_BINARY)
     Return OfficeAppVersion
 End Function
 
@@ -480,10 +475,10 @@ Public Sub StoreSortPatterns()
       Dim strInitial1Pattern As String = "((ຫ" & strWorVPattern & ")|(" & strInitialPattern & "[ວຣລຼ]?)|(ວ))"
 
       Dim strTonePattern As String = "[" & Replace("ກ່ກ້ກ໊ກ໋ກ໌", "ກ", "", 1) & "]?"
-      Dim stringinalPattern As String = "[ກດບງຍນມວ]"
+      Dim strFinalPattern As String = "[ກດບງຍນມວ]"
       Dim strExtra As String = "((ໆ[.]?)|(ຯ[.]?)|([ກ-ຮ]໌[.]?)|([.]))"
 
-      Dim strPatterns(39) As String
+      Dim strPatterns(MAXPATTERN) As String
       ' Each element of the strPatterns array contains one hard syllable pattern template.
       ' Each element of the basic sort order array, which has the same dimension as strPatterns,
       ' is a linear representation of the order of Cytenex characters
@@ -505,41 +500,41 @@ Public Sub StoreSortPatterns()
       ' ໂC = -o - treat as A' to sort
 
       strPatterns(0) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EB0"                               '  A°
-      strPatterns(1) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & ")"     '  AB°
-      strPatterns(2) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EB2(?<Final>" & stringinalPattern & "?)"    'AB
-      strPatterns(3) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB4(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & "?)"    ' A°B
-      strPatterns(4) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB5(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & "?)"    ' A°B
-      strPatterns(5) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB6(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & "?)"    ' A°B
-      strPatterns(6) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB7(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & "?)"    ' A°B
-      strPatterns(7) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB8(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & "?)"    ' A°B
-      strPatterns(8) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB9(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & "?)"    ' A°B
+      strPatterns(1) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & ")"     '  AB°
+      strPatterns(2) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EB2(?<Final>" & strFinalPattern & "?)"    'AB
+      strPatterns(3) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB4(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & "?)"    ' A°B
+      strPatterns(4) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB5(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & "?)"    ' A°B
+      strPatterns(5) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB6(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & "?)"    ' A°B
+      strPatterns(6) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB7(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & "?)"    ' A°B
+      strPatterns(7) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB8(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & "?)"    ' A°B
+      strPatterns(8) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB9(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & "?)"    ' A°B
       strPatterns(9) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EB0"                                         ' A'°
-      strPatterns(10) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & ")"     ' AB°
-      strPatterns(11) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")(\u00B7?)(?<Final>" & stringinalPattern & "?)"  ' A'°B
+      strPatterns(10) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & ")"     ' AB°
+      strPatterns(11) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")(\u00B7?)(?<Final>" & strFinalPattern & "?)"  ' A'°B
       strPatterns(12) = "^\u0EC1(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EB0"                      ' A'°
-      strPatterns(13) = "^\u0EC1(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & ")"            ' AB°
-      strPatterns(14) = "^\u0EC1(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")(\u00B7?)(?<Final>" & stringinalPattern & "?)"         ' A'°B
+      strPatterns(13) = "^\u0EC1(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & ")"            ' AB°
+      strPatterns(14) = "^\u0EC1(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")(\u00B7?)(?<Final>" & strFinalPattern & "?)"         ' A'°B
       strPatterns(15) = "^\u0EC2(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EB0"                         ' A'°
-      strPatterns(16) = "^(?<Initial>" & strInitial1Pattern & ")\u0EBB(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & ")"              'AຯB
-      strPatterns(17) = "^\u0EC2(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")(\u00B7?)(?<Final>" & stringinalPattern & "?)"           'A'°B"
+      strPatterns(16) = "^(?<Initial>" & strInitial1Pattern & ")\u0EBB(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & ")"              'AຯB
+      strPatterns(17) = "^\u0EC2(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")(\u00B7?)(?<Final>" & strFinalPattern & "?)"           'A'°B"
       strPatterns(18) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EB2\u0EB0"                 ' a'°B
-      strPatterns(19) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0EAD(?<Final>" & stringinalPattern & ")"                   ' A°Bອ
+      strPatterns(19) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0EAD(?<Final>" & strFinalPattern & ")"                   ' A°Bອ
       strPatterns(20) = "^(?<Initial>" & strInitial1Pattern & ")\u0ECD(?<Tone>" & strTonePattern & ")"                              ' A°Bຳ
-      strPatterns(21) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EAD(?<Final>" & stringinalPattern & ")"               ' A°Bອ
-      strPatterns(22) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB4(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & "?)"     ' A'°B
-      strPatterns(23) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB5(?<Tone>" & strTonePattern & ")(?<Final>" & stringinalPattern & "?)"     ' A'°B
+      strPatterns(21) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EAD(?<Final>" & strFinalPattern & ")"               ' A°Bອ
+      strPatterns(22) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB4(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & "?)"     ' A'°B
+      strPatterns(23) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB5(?<Tone>" & strTonePattern & ")(?<Final>" & strFinalPattern & "?)"     ' A'°B
       strPatterns(24) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0E8D"                                   ' A'°Bຳ
       strPatterns(25) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0EBD\u0EB0"                      ' A'°Bເອ
-      strPatterns(26) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0EBD(?<Final>" & stringinalPattern & ")"              ' AB°ຽ
+      strPatterns(26) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0EBD(?<Final>" & strFinalPattern & ")"              ' AB°ຽ
       strPatterns(27) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0E8D"                             ' A'°ຳ
       strPatterns(28) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0EBD"                               ' A'°ຽ
-      strPatterns(29) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EBD(?<Final>" & stringinalPattern & ")"                ' A°B'ຽ
-      strPatterns(30) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB6(?<Tone>" & strTonePattern & ")\u0EAD(?<Final>" & stringinalPattern & "?)"      ' A'°B°Bອ
-      strPatterns(31) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB7(?<Tone>" & strTonePattern & ")\u0EAD(?<Final>" & stringinalPattern & "?)"      ' A'°B°Bອ
+      strPatterns(29) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EBD(?<Final>" & strFinalPattern & ")"                ' A°B'ຽ
+      strPatterns(30) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB6(?<Tone>" & strTonePattern & ")\u0EAD(?<Final>" & strFinalPattern & "?)"      ' A'°B°Bອ
+      strPatterns(31) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EB7(?<Tone>" & strTonePattern & ")\u0EAD(?<Final>" & strFinalPattern & "?)"      ' A'°B°Bອ
       strPatterns(32) = "^(?<Initial>" & strInitial1Pattern & ")\u0EBB(?<Tone>" & strTonePattern & ")\u0EA7\u0EB0"                               ' AຯBວະ
-      strPatterns(33) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0EA7(?<Final>" & stringinalPattern & ")"          ' A°Bວ
+      strPatterns(33) = "^(?<Initial>" & strInitial1Pattern & ")\u0EB1(?<Tone>" & strTonePattern & ")\u0EA7(?<Final>" & strFinalPattern & ")"          ' A°Bວ
       strPatterns(34) = "^(?<Initial>" & strInitial1Pattern & ")\u0EBB(?<Tone>" & strTonePattern & ")\u0EA7"                                   ' AຯBວ
-      strPatterns(35) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EA7(?<Final>" & stringinalPattern & ")"            ' A°Bວ
+      strPatterns(35) = "^(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")\u0EA7(?<Final>" & strFinalPattern & ")"            ' A°Bວ
       strPatterns(36) = "^\u0EC4(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")"                                   ' pattern for -ai
       strPatterns(37) = "^\u0EC3(?<Initial>" & strInitial1Pattern & ")(?<Tone>" & strTonePattern & ")"                                   ' pattern for -ai
       strPatterns(38) = "^\u0EC0(?<Initial>" & strInitial1Pattern & ")\u0EBB(?<Tone>" & strTonePattern & ")\u0EB2"                                     ' pattern for -ao
@@ -611,7 +606,7 @@ Sub ExitBrireLor()
       Dim Command(2) As Short, Reply(2) As Short
 
       Command(0) = -1
-      CallNamedPipe("\\.\pipe\BrireLor", Command, 4, Reply, 4, garbage, 10000)
+      CallNamedPipe(MyPipe, Command, 4, Reply, 4, garbage, 10000)
 
       EnableMapping(0)
 
@@ -653,7 +648,7 @@ Dim AB As System.Threading.AbandonedMutexException
   If MustCreate Then
     AlreadyExecuting = False
   Else
-    MsgBox("You must terminate any earlier version of CyteNex for Windows before starting BrireLor.", MsgBoxStyle.Critical, "CyteNex for Windows Version 8")
+    MsgBox("You must terminate any earlier version of CyteNex for Windows before starting BrireLor.", MsgBoxStyle.Critical, MYCAPTION)
   End If
 End Function
 
@@ -763,7 +758,7 @@ Dim DBFile, DBPassword As String
     DBCyteNex = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OleDb.4.0;Data Source=" & DBFile & "; Jet OLEDB:Database Password=" & DBPassword & ";")
   Catch ex As Exception
 
-    MsgBox("Can't open Lao reference database! Re-install BrireLor", MsgBoxStyle.Critical, "CyteNex for Windows Version 8")
+    MsgBox("Can't open Lao reference database! Re-install BrireLor", MsgBoxStyle.Critical, MYCAPTION)
 
     Return Nothing
   End Try

@@ -682,7 +682,7 @@ Friend Class ThaiWordList
         ' are on disk first.
         If Not clear Then Exit Sub
         If MsgBox("Are you sure you want to remove " & sCategories.ToUpper & " entries from the Thai-Lao word list?", _
-               MsgBoxStyle.Question + vbYesNo, "CyteNex for Windows Version 8") = MsgBoxResult.No Then
+               MsgBoxStyle.Question + vbYesNo, MYCAPTION) = MsgBoxResult.No Then
             Exit Sub
         End If
 
@@ -700,7 +700,7 @@ Friend Class ThaiWordList
         ThaiDictionary.ReloadThaiLao(dbConnection)
 
         ' notify user
-        MsgBox(n & " Lao entries removed from the Thai-Lao word list", MsgBoxStyle.Information, "CyteNex for Windows Version 8")
+        MsgBox(n & " Lao entries removed from the Thai-Lao word list", MsgBoxStyle.Information, MYCAPTION)
 
         ' dAdapter -- update Thai word list
         dTable.Clear()
@@ -835,7 +835,7 @@ Friend Class ThaiWordList
         ' reload the Thai-Lao word list in the spell checker, since that list may have changed
         ThaiDictionary.ReloadThaiLao(dbConnection)
         ' notify user
-        MsgBox(n & " entries inserted into the Thai-Lao word list", MsgBoxStyle.Information, "CyteNex for Windows Version 8")
+        MsgBox(n & " entries inserted into the Thai-Lao word list", MsgBoxStyle.Information, MYCAPTION)
 
         ' dAdapter -- update Thai word list
         dTable.Clear()

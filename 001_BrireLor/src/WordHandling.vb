@@ -127,7 +127,7 @@ Public Class LaoDictionary
 
         ' The key column must stay at index 2 whichever sort method is chosen, because the loop
         ' reads the key with GetString(2).
-        If Initialization.Options.SortMethod = 2 Then
+        If Initialization.Options.SortMethod = SortMethods.IVFT Then
             sSQL = "SELECT tword,splitword,sortkey2,custom AS sortkey" & vbCrLf
         Else
             sSQL = "SELECT tword,splitword,sortkey,custom" & vbCrLf
@@ -191,7 +191,6 @@ Public Class LaoDictionary
 
         Dim sSub As New LaoString
         Dim LEzero As New LaoWordEntry
-        Dim LEplus As New LaoWordEntry
 
         ' Only the outermost call joins syllables and omits the leading mark. Recursive calls pass
         ' subString True.
@@ -387,8 +386,8 @@ Public Class LaoDictionary
 
         Dim sSub As New LaoString
         Dim LE As New LaoWordEntry
-        Dim n, nDelim, nDelim2 As Integer
-        Dim sDelim, sDelim2, s2, s1, sSplit, sSplit2 As String
+        Dim n, nDelim2 As Integer
+        Dim sDelim, s2, s1, sSplit, sSplit2 As String
         Dim n1, n2 As Integer
 
         ' Look for dictionary words in first qMax chars
@@ -506,14 +505,14 @@ Public Class LaoDictionary
         Dim wAlt As LaoString
         ' The entry is flagged Custom, which allows DeleteWordFromUserList to remove it later.
         Dim LE As New LaoWordEntry(sDict, sKey, True) 'New LaoWordEntry object for Dict entry
-        If Initialization.Options.SortMethod = 2 Then LE.Key = sIVFT
+        If Initialization.Options.SortMethod = SortMethods.IVFT Then LE.Key = sIVFT
 
         Try 'Add to in memory database
             ' The word goes into Dict before the database, so a word already listed is refused
             ' without touching LaoWords.
             Dict.Add(w, LE)
         Catch ex As Exception
-            If Direct Then MsgBox("That word is already listed!", MsgBoxStyle.Exclamation, "CyteNex for Windows Version 8")
+            If Direct Then MsgBox("That word is already listed!", MsgBoxStyle.Exclamation, MYCAPTION)
             Return False
         End Try
 
@@ -533,7 +532,7 @@ Public Class LaoDictionary
         dbCommand.Parameters.AddWithValue("sortkey2", sIVFT)
         dbCommand.Parameters.AddWithValue("tword", w.Word)
 
-        Dim Answer As Object
+        Dim Answer As Boolean
 
         Try 'Make a Dictionary entry
             ' The return value reflects only this insert. Failed alternate inserts below do not
@@ -542,17 +541,17 @@ Public Class LaoDictionary
         Catch ex As Exception
             ' The word is not stored, so it leaves Dict too and may be added again.
             Dict.Remove(w)
-            If Direct Then MsgBox("That word is already included in the database!", MsgBoxStyle.Exclamation, "CyteNex for Windows Version 8")
+            If Direct Then MsgBox("That word is already included in the database!", MsgBoxStyle.Exclamation, MYCAPTION)
             Return False
         End Try
 
         Dim sAltlist As String = ListAlternates(s)
         ' A word with no ligature consonants has no alternates.
-        If sAltlist.Length = 0 Then Return CBool(Answer)
+        If sAltlist.Length = 0 Then Return Answer
 
         Dim saList() As String = sAltlist.Split(","c)
 
-        If saList.Length = 0 Then Return CBool(Answer)
+        If saList.Length = 0 Then Return Answer
 
         For i As Integer = 0 To saList.Length - 1
             wAlt = New LaoString()
@@ -562,7 +561,7 @@ Public Class LaoDictionary
             LE.Split = LaoStrings.BreakAtSyllables(saList(i))
             ' Alternates share the main word's key, so they sort in the same place.
             LE.Key = sKey
-            If Initialization.Options.SortMethod = 2 Then LE.Key = sIVFT
+            If Initialization.Options.SortMethod = SortMethods.IVFT Then LE.Key = sIVFT
             Try 'Merge the alternate
                 ' An alternate already in Dict is left as it is.
                 Dict.Add(wAlt, LE)
@@ -587,7 +586,7 @@ Public Class LaoDictionary
             End Try
         Next
 
-        Return CBool(Answer)
+        Return Answer
 
     End Function
 

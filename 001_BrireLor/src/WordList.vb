@@ -140,7 +140,7 @@ Public Class WordList
         s = "Lao word" & vbTab & "Lao syllables" & vbTab _
             & "KeyIFVT" & vbTab & "KeyIVFT" & vbTab & "Old" & vbTab & "Alt"
         wordFile.WriteLine(s)
-        Dim dummy As Integer, Word As String
+        Dim Word As String
         While oleReader.Read()
             s = ""
             For i As Integer = 0 To 3
@@ -148,7 +148,7 @@ Public Class WordList
                 ' later columns stay aligned for import.
                 Try
                     If i = 0 Then
-                        dummy = oleReader.GetBytes(i, 0, wordBuffer, 0, 32)
+                        oleReader.GetBytes(i, 0, wordBuffer, 0, 32)
                         Word = LaoStrings.ByteArrayToStr(wordBuffer)
                     Else : Word = oleReader.GetString(i)
                     End If
@@ -169,12 +169,12 @@ Public Class WordList
         oleReader.Close()
         If MsgBox("User-added entries have been saved as " & saveTitle & "." & vbCrLf & _
                   "Do you want to remove them from the Lao word list?" _
-                  , vbQuestion + vbYesNo, "CyteNex for Windows Version 8") = vbNo Then Exit Sub
+                  , vbQuestion + vbYesNo, MYCAPTION) = vbNo Then Exit Sub
         ' This removes every custom entry, which is the same set the export query selected.
         queryString = "DELETE * FROM LaoWords WHERE (custom=True)"
         queryCommand.CommandText = queryString
         Dim numRecords As Integer = queryCommand.ExecuteNonQuery()
-        MsgBox(numRecords & " entries removed from the Lao word list", vbInformation, "CyteNex for Windows Version 8")
+        MsgBox(numRecords & " entries removed from the Lao word list", vbInformation, MYCAPTION)
         ReloadList(lastWord)
     End Sub
 
@@ -241,12 +241,12 @@ Public Class WordList
         wordFile.Close()
         endMessage = imported.ToString & " entries added to the Lao word list"
         If failed > 0 Then endMessage &= " (" & failed & " entries skipped)"
-        MsgBox(endMessage, vbInformation, "CyteNex for Windows Version 8")
+        MsgBox(endMessage, vbInformation, MYCAPTION)
         ReloadList(lastWord)
     End Sub
 
     Private Sub ListIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles List.SelectionChangeCommitted
-        Dim ListIndex As Integer = List.SelectedIndex, itsCustom As Boolean = False
+        Dim itsCustom As Boolean = False
         If FindWord(List.Text, itsCustom) Then
             btnProperties.Enabled = True
             btnDelete.Enabled = itsCustom
@@ -295,7 +295,7 @@ Public Class WordList
             End If
         End If
         If ambiguous Then If MsgBox("The word you have entered does not follow Lao spelling rules." & vbCrLf & _
-                    "Are you sure you want to add it?", vbQuestion + vbYesNo + vbDefaultButton2, "CyteNex for Windows Version 8") _
+                    "Are you sure you want to add it?", vbQuestion + vbYesNo + vbDefaultButton2, MYCAPTION) _
                     = vbNo Then Exit Sub
         LaoDictionary.AddWordToUserList(word, dbConnection, True)
         ' A reload is forced because the cached first character would otherwise suppress it.
