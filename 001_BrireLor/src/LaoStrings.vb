@@ -29,9 +29,9 @@ Module LaoStrings
         Dim LaoSeg As New Regex(LaoSegPattern)
         Dim Segmts As String()
         Dim Matches As MatchCollection = LaoSeg.Matches(s)
-        Dim J, J2 As Object
-        Dim I As Object
-        Dim Ndx As Object
+        Dim J, J2 As Integer
+        Dim I As Integer
+        Dim Ndx As Integer
 
         'Allocate array size (array bottom = 0)
         Ndx = 2 * Matches.Count
@@ -457,11 +457,11 @@ Module LaoStrings
         If sL > 0 Then sStr = sIn Else sStr = "(empty string)"
 
         If Thai Then
-            Dim haa As New ThaiMsg(sStr, Centred, False)
-            Return haa.ShowDialog()
+            Dim msgForm As New ThaiMsg(sStr, Centred, False)
+            Return msgForm.ShowDialog()
         Else
-            Dim haa As New LaoMsg(sStr, Centred, False)
-            Return haa.ShowDialog()
+            Dim msgForm As New LaoMsg(sStr, Centred, False)
+            Return msgForm.ShowDialog()
         End If
 
     End Function
@@ -476,11 +476,11 @@ Module LaoStrings
 
         If Thai Then
 
-            Dim haa As New ThaiMsg(s, True, True)
-            Return haa.ShowDialog()
+            Dim msgForm As New ThaiMsg(s, True, True)
+            Return msgForm.ShowDialog()
         Else
-            Dim haa As New LaoMsg(s, True, True)
-            Return haa.ShowDialog()
+            Dim msgForm As New LaoMsg(s, True, True)
+            Return msgForm.ShowDialog()
         End If
     End Function
     'EXPORT: A boolean Thai messagebox

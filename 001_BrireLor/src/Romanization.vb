@@ -85,10 +85,10 @@ Module Romanization
                         For i = 0 To MAXVOWEL
                             .Vowel(i) = oleDbDataReader1.GetValue(i + MAXCONS + 4).ToString
                         Next
-                        For i = 0 To 6
+                        For i = 0 To MAXTONE
                             .Tone(i) = oleDbDataReader1.GetValue(i + MAXCONS + MAXVOWEL + 5).ToString
                         Next
-                        For i = 0 To 2
+                        For i = 0 To MAXFINAL
                             .Final(i) = oleDbDataReader1.GetValue(i + MAXCONS + MAXVOWEL + 6 + 6).ToString
                         Next
                         .Rep = oleDbDataReader1.GetValue(89).ToString
@@ -220,7 +220,7 @@ Module Romanization
         Dim pa() As String
         Dim laoString As New LaoString
         Dim laoEntry As New LaoWordEntry("", "", False)
-        Dim katakana As String
+        Dim romanWord As String
 
         delimiter = ChrW(&H200B)
         delimiter2 = delimiter & delimiter
@@ -245,10 +245,10 @@ Module Romanization
                     p = laoEntry.Key
                     ' If RomanFromKey throws, the word falls back to the spelling rules.
                     Try
-                        katakana = RomanFromKey(p, Options.SortMethod)
+                        romanWord = RomanFromKey(p, Options.SortMethod)
                         ' Dictionary hyphens become Chr(&HAD), the same separator the rule path
                         ' uses.
-                        reply &= blank & katakana.Replace("-", hyphen)
+                        reply &= blank & romanWord.Replace("-", hyphen)
                     Catch ex As Exception
                         reply &= blank & RomanizeSyllable(laoString.Word)
                     End Try

@@ -92,8 +92,8 @@ Public Class ThaiDictionary
         Dim dbReader As OleDbDataReader = dbCommand.ExecuteReader
 
         ' Load word list into the dictionary
-        Dim KeyX As String = ""
-        Dim AttA As String = ""
+        Dim NextThai As String = ""
+        Dim NextLao As String = ""
         ' The first row starts the current group. If it cannot be read, the whole load returns
         ' False.
         If dbReader.Read Then
@@ -115,14 +115,14 @@ Public Class ThaiDictionary
             ' Read table row by row and load into the dictionary
             While dbReader.Read
                 Try
-                    KeyX = dbReader.GetString(0)
-                    AttA = dbReader.GetString(1)
+                    NextThai = dbReader.GetString(0)
+                    NextLao = dbReader.GetString(1)
                     Dflt = dbReader.GetBoolean(2)
                     ' Rows with an empty Thai or Lao value are skipped, and rows that throw, such
                     ' as nulls, are dropped by the empty Catch.
-                    If KeyX.Length > 0 And AttA.Length > 0 Then
-                        If KeyX = Thai Then
-                            Lao = Lao & "," & AttA
+                    If NextThai.Length > 0 And NextLao.Length > 0 Then
+                        If NextThai = Thai Then
+                            Lao = Lao & "," & NextLao
                             If Dflt Then Update = False
                         Else ' Add to the dictionary
                             ThaiDictionary.Count += 1
@@ -131,8 +131,8 @@ Public Class ThaiDictionary
                             If Update Then Lao &= "*"
                             ' A key the comparer takes as one already stored keeps the first group.
                             If Dict.ContainsKey(Thai) Then ThaiDictionary.Count -= 1 Else Dict.Add(Thai, Lao)
-                            Thai = KeyX
-                            Lao = AttA
+                            Thai = NextThai
+                            Lao = NextLao
                             Update = Not Dflt
                         End If
                     End If
@@ -238,7 +238,7 @@ Public Class Syllable
         Dim Tone As UInt32
         Dim Vowel As UInt32
         Dim zExtra As String
-        Dim zVowel As String
+        Dim zFinal As String
         Dim SyllableX As String
         Dim zTone As String
         Dim VowelX As String
@@ -246,7 +246,7 @@ Public Class Syllable
         If key = "" Then Return Nothing
         If Method = 0 Then Method = CUInt(Initialization.Options.SortMethod)
 
-        tokens = key.Split(CType(".", Char))
+        tokens = key.Split("."c)
         ' The key needs six dot-separated fields. More fields return Nothing; fewer raise an
         ' IndexOutOfRangeException.
         If tokens.Length > 6 Then Return Nothing
@@ -290,12 +290,12 @@ Public Class Syllable
 
         If Final > 0 Then
             If Final <= Consonants1.Length Then
-                zVowel = Consonants1.Substring(CInt(Final) - 1, 1)
+                zFinal = Consonants1.Substring(CInt(Final) - 1, 1)
             Else
-                zVowel = "?"
+                zFinal = "?"
             End If
         Else
-            zVowel = ""
+            zFinal = ""
         End If
         ' Tones 1 to 4 become U+0EC8 to U+0ECB, since 3783 is &HEC7. Tone 5 gives "?", and 0 or 6
         ' write no mark.
@@ -325,15 +325,15 @@ Public Class Syllable
         ' if MarkFinal is True then:
         '     if no tone mark is written and Final is a sonorant,
         '     prefix the dot (U+00B7) to the Final for these vowel patterns.
-        If MarkFinal And (zTone = "") And ("ງຍນມຣ​ລວ".Contains(zVowel)) And _
-                        (zVowel <> "") Then
+        If MarkFinal And (zTone = "") And ("ງຍນມຣ​ລວ".Contains(zFinal)) And _
+                        (zFinal <> "") Then
             Select Case VowelX
                 Case "ເກ່ດ", "ແກ່ດ", "ໂກ່ດ"
                     SyllableX = SyllableX.Replace("ດ", "·ດ")
             End Select
         End If
 
-        SyllableX = SyllableX.Replace("ດ", zVowel)
+        SyllableX = SyllableX.Replace("ດ", zFinal)
         SyllableX = SyllableX.Replace("*", InitialX)
         SyllableX = SyllableX & zExtra
 

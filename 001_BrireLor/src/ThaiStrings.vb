@@ -48,7 +48,7 @@ Module ThaiStrings
         ' \p{Pd} keeps hyphen-like dashes inside a Thai run; a single trailing period is absorbed
         ' into the run.
         Const pat As String = "([\p{IsThai}\p{Pd}]+\.?)"    ' One or more Thai Characters followed by an optional period
-        Dim rx, n, j, k
+        Dim rx, n, j, k As Integer
         Dim ThaiString As String()
         Dim reg As Regex = New Regex(pat)
         Dim matches As MatchCollection = reg.Matches(s)
@@ -355,7 +355,7 @@ Module ThaiStrings
         If ThaiDictionary.Dict.TryGetValue(ts, s) Then
             ' The Thai Dictionary returns a String
             ' Step 40 The Cytenex only option simply returns the word unchanged if it exists at all
-            If Initialization.Options.ThaiLaoSelection = 4 Then Return ts
+            If Initialization.Options.ThaiLaoSelection = ThaiLaoSelections.None Then Return ts
             ' An empty stored value falls through to "" and counts as not found.
             If s.Length > 0 Then
                 Dim bAddStar As Boolean = False
@@ -416,7 +416,7 @@ Module ThaiStrings
         If tSyl.Length > 9 Then Return ""
         If tSyl.Length = 1 Then
             ' Step 5:   Single Thai character marking the halting tone of a short atonic vowel form
-            If Initialization.Options.ThaiLaoSelection = 4 Then Return tSyl
+            If Initialization.Options.ThaiLaoSelection = ThaiLaoSelections.None Then Return tSyl
             ' A lone ณ gets a fixed reading instead of its character mapping.
             If tSyl = "ณ" Then Return "ນະ"
             Return ThaiLaoCharacter(tSyl)
@@ -440,7 +440,7 @@ Module ThaiStrings
         tFinal = m.Groups("final").Value
         ' Rejects a tone sign together with a final ก, ด or บ in syllables over 3 characters.
         If tTone.Length > 0 And tFinal.Length > 0 And tSyl.Length > 3 And InStr("กดบ", tFinal) > 0 Then Return ""   'Thai error -- tone signs cannot follow these finals
-        If Initialization.Options.ThaiLaoSelection = 4 Then Return tSyl
+        If Initialization.Options.ThaiLaoSelection = ThaiLaoSelections.None Then Return tSyl
         ' So now we have a match, we need to work on the Lao transcription
         tInit = ThaiLaoCharacter(tInit)
         tTone = ThaiLaoCharacter(tTone)
@@ -463,7 +463,7 @@ Module ThaiStrings
     '-----------------------------------------------------------------------------------------------------
     Public Function ThaiLaoCharacter(ByVal t As String, Optional ByVal Final As Boolean = False) As String
         If t.Length = 0 Then Return t
-        If Initialization.Options.ThaiLaoSelection = 4 Then Return t
+        If Initialization.Options.ThaiLaoSelection = ThaiLaoSelections.None Then Return t
         ' For now convert each thai char to a Lao char if possible. Later we shall need to handle
         ' cases which are only uniquely determined in context by adjacent characters etc
         Dim i As Integer

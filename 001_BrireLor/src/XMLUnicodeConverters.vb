@@ -28,8 +28,8 @@ Module XMLUnicodeConverters
         Dim ST As LaoStyle
         ' With no resolver, loading never fetches an external DTD or entity named in the file.
         xmlDOM.XmlResolver = Nothing
-        Xmldom.Load(InFile)
-        nsMgr = New System.Xml.XmlNamespaceManager(xmlDom.NameTable)
+        xmlDOM.Load(InFile)
+        nsMgr = New System.Xml.XmlNamespaceManager(xmlDOM.NameTable)
         nsMgr.AddNamespace("w", NSWordML)
         nsMgr.AddNamespace("wx", NSWordHints)
         Dim root As XmlElement = xmlDOM.DocumentElement
@@ -106,7 +106,7 @@ Module XMLUnicodeConverters
             IsLaoFont = LaoFontType(CurrentFont, s, FontScale)
             ' CByte throws OverflowException if the font type is above 255, so only types 1 to 255
             ' can be converted.
-            If IsLaoFont > 0 Then N.InnerText = ToUnicode(N.InnerText.ToString, CByte(IsLaoFont)).ToString
+            If IsLaoFont > 0 Then N.InnerText = ToUnicode(N.InnerText, CByte(IsLaoFont))
             If NLW > 0 Then
                 If Meter.Cancelled = True Then
                     If Not MeterXML Is Nothing Then
@@ -254,13 +254,13 @@ Module XMLUnicodeConverters
                 .CS = x.GetAttribute("cs", NSWordML)
             End With
             x.MoveToParent()
-            RetVal = CStr(wf0.Name)
+            RetVal = wf0.Name
         End If
         ' A wx:font hint, when present, takes precedence over the rFonts attributes.
         If x.MoveToChild("font", NSWordHints) Then
             wf0.xVal = x.GetAttribute("val", NSWordHints)
             x.MoveToParent()
-            RetVal = CStr(wf0.Name)
+            RetVal = wf0.Name
         End If
         If RetVal = "" Then Return sFont
         wf = wf0
@@ -330,10 +330,10 @@ Class WordFontDescriptor
     ''' Priority is hint, then ascii, then h-ansi, then cs. For example, ascii "" and h-ansi "X"
     ''' give "X". If all are empty, the result is "".
     ''' </summary>
-    Public Function Name() As Object
+    Public Function Name() As String
         Dim s As String
         For Each s In New String() {xVal, Ascii, ANSI, CS}
-            If s <> "" Then Return CStr(s)
+            If s <> "" Then Return s
         Next
         Return ""
     End Function
