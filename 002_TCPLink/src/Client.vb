@@ -66,8 +66,8 @@ Public Class Client
         If Data = "" Then
             Data = "￼"
         End If
-        Dim byteData = System.Text.Encoding.UTF8.GetBytes(Data)
-        mySocket.Send(byteData)
+        Dim bytes = System.Text.Encoding.UTF8.GetBytes(Data)
+        mySocket.Send(bytes)
 
     End Sub
 

@@ -10,7 +10,7 @@ Imports System.Net.NetworkInformation
 Public Module TCPControl
     Dim tcpThread As Thread
     Dim tcpListener As TcpListener
-    Dim x As Client
+    Dim newClient As Client
     Dim tcpPort As Integer
     Dim cmd, arg As Byte
     Dim OutputString As String
@@ -49,9 +49,9 @@ Public Module TCPControl
             'In the application, you can now use a TCP client to connect to this server
             Do
                 'This thread will block until there's an incoming connection waiting - We are now listening!
-                x = New Client(tcpListener.AcceptSocket)
-                AddHandler x.Disconnected, AddressOf OnDisconnected 'ignore
-                AddHandler x.DataReceived, AddressOf OnDataReceived 'run each line
+                newClient = New Client(tcpListener.AcceptSocket)
+                AddHandler newClient.Disconnected, AddressOf OnDisconnected 'ignore
+                AddHandler newClient.DataReceived, AddressOf OnDataReceived 'run each line
             Loop
         Catch ex As Exception
             ' Stopping the listener ends AcceptSocket here too; only a failed start is reported.
@@ -63,36 +63,36 @@ Public Module TCPControl
         'Stuff when disconnected (ignore for now)
     End Sub
 
-    Private Sub OnDataReceived(ByVal x As Client, ByVal Data As String)
+    Private Sub OnDataReceived(ByVal sender As Client, ByVal Data As String)
         'Line of data sent to the client from the remote program
         'Assume first byte is the command to send
         ' Each connection keeps its own request and gets its own reply; one request at a time
         ' goes to the pipe.
         SyncLock PipeLock
-            If x.Waiting Then
-                x.Cmd = CByte(AscW(Data.Chars(0)))
-                x.Arg = Val(Mid(Data, 2, 3)) 'Command option as 3 digits
-                x.NChars = Val(Mid(Data, 5, 6)) 'Number of characters in the rest of the string as 6 digits, eg "000042"
-                x.InputString = Mid(Data, 11)
-                x.Waiting = False
+            If sender.Waiting Then
+                sender.Cmd = CByte(AscW(Data.Chars(0)))
+                sender.Arg = Val(Mid(Data, 2, 3)) 'Command option as 3 digits
+                sender.NChars = Val(Mid(Data, 5, 6)) 'Number of characters in the rest of the string as 6 digits, eg "000042"
+                sender.InputString = Mid(Data, 11)
+                sender.Waiting = False
             Else
-                x.InputString += Data
+                sender.InputString += Data
             End If
-            If x.InputString.Length >= x.NChars Then
+            If sender.InputString.Length >= sender.NChars Then
                 'Got all of the data
-                cmd = x.Cmd
-                arg = x.Arg
-                OutputString = ProcessData(x.InputString)
+                cmd = sender.Cmd
+                arg = sender.Arg
+                OutputString = ProcessData(sender.InputString)
                 'Send back the result
                 nChars = OutputString.Length
                 OutputString = nChars.ToString("000000") + OutputString
                 While Len(OutputString) > 100
-                    x.Send(Left(OutputString, 100))
+                    sender.Send(Left(OutputString, 100))
                     OutputString = Mid(OutputString, 101)
                 End While
-                x.Send(OutputString)
+                sender.Send(OutputString)
                 'Wait for next command
-                x.Waiting = True
+                sender.Waiting = True
             End If
         End SyncLock
     End Sub
@@ -203,8 +203,7 @@ Public Module TCPControl
             Dim len As Integer = 0
             len = ioStream.ReadByte()
             len = len + ioStream.ReadByte * 256
-            Dim inBuffer As Array
-            inBuffer = Array.CreateInstance(GetType(Byte), len)
+            Dim inBuffer(len - 1) As Byte
             ' A long reply can take several reads.
             Dim got As Integer = 0
             Dim n As Integer = 1
