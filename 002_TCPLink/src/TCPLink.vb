@@ -8,8 +8,8 @@ Public Class TCPLink
             BeginInvoke(New MethodInvoker(AddressOf Close))
         Else
             InstallInDesignScript(False)
-            Dim definitivePort As Integer = FindDefaultTCPPort()
-            Dim startPort As Integer = FindAvailableServerPort(definitivePort)
+            Dim defaultPort As Integer = FindDefaultTCPPort()
+            Dim startPort As Integer = FindAvailableServerPort(defaultPort)
             ' No free port (0) is not saved, so the next start searches again.
             If startPort > 0 Then SaveDefaultTCPPort(startPort)
             ' Only a positive port starts the listener; otherwise the form closes.
