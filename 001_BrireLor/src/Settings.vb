@@ -209,17 +209,7 @@ Public Class Settings
         Return nState
     End Function
     Public Sub Refresh(ByVal bSave As Boolean)
-        ' Must build the same bits as State.
-        Dim nState As UInteger = 0
-        If MappingOn Then nState = nState Or MD_MAPPED
-        If Unicode Then nState = nState Or MD_UNICODE
-        If Wrap Then nState = nState Or MD_WRAP
-        If Constrain Then nState = nState Or MD_CONSTRAIN
-        If Phonetic Then nState = nState Or MD_PHONETIC
-        If Lao95 Then nState = nState Or MD_LAO95
-        If UseZWSP Then nState = nState Or MD_USEZWSP
-        If Lao2000 Then nState = nState Or MD_LAO2000
-        SetLaoKeyState(nState, MD_MASK)
+        SetLaoKeyState(State(), MD_MASK)
         If bSave Then Save()
     End Sub
     Public Function Clone() As Settings
